@@ -1,0 +1,332 @@
+Option Explicit On
+Imports System.IO
+Imports System.Net.Sockets
+Imports System.Threading
+Imports System.Net
+Imports System.Diagnostics.Debug
+Imports System.Runtime.InteropServices
+Imports Microsoft.VisualBasic
+Imports Microsoft.VisualBasic.Strings
+Imports Microsoft.VisualBasic.ControlChars
+Imports Microsoft.VisualBasic.PowerPacks.Printing.Compatibility.VB6
+Imports ICSharpCode.SharpZipLib
+
+Partial Public Class Panel
+    Inherits System.Windows.Forms.Form
+
+    Public WithEvents WC As System.Net.WebClient
+    Public WithEvents ListView_download As ListViewNoFlicker
+    Public WithEvents ListView_log As ListViewNoFlicker
+
+#Region "Startup"
+
+    Private Sub Panel_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+
+        ' The form stays hidden while settings load, so window size, position and colours from the
+        ' config file are applied before it is first drawn.
+        Me.Hide()
+        Me.Text = "Evvibex 8.2.9a"
+        ' Both lists must exist before Init_ConfigFile, which writes saved widths into the
+        ' download list's columns.
+        Init_Create_ListView_Download()
+        Init_Create_ListView_Log()
+        Init_ConfigFile()
+        Init_FileTypes()
+        Add_Search_Tab(True, "")
+        Init_ServerList(False)
+        Init_ChannelList(False)
+        Init_Downloads()
+        Init_Favorites_Blacklist()
+        Init_Songlists()
+        Init_Log()
+        Init_Nickname(False)
+        Init_IRC_Colors()
+        Init_Startup()
+        Connect_Server(True)
+
+        ' News and the update check run only after the form is shown.
+        Me.Show()
+        Init_News()
+        CheckForUpdate()
+
+    End Sub
+
+    Private Sub Init_Create_ListView_Download()
+
+        ListView_download = New ListViewNoFlicker
+        ListView_download.View = View.Details
+        ListView_download.HeaderStyle = ColumnHeaderStyle.Nonclickable
+        ListView_download.BackColor = System.Drawing.Color.Black
+        ListView_download.ForeColor = Label_FontSample.ForeColor
+        ListView_download.FullRowSelect = True
+        ListView_download.MultiSelect = False
+        ListView_download.HideSelection = False
+        ListView_download.Font = Font_Regular
+        ListView_download.Anchor = AnchorStyles.Top Or AnchorStyles.Bottom Or AnchorStyles.Left Or AnchorStyles.Right
+        ListView_download.ShowItemToolTips = True
+        ListView_download.MinimumSize = New Point(1, 100)
+        With ListView_download.Columns
+
+            .Add("User", 90)
+            .Add("Title", 460)
+            .Add("Speed", 80)
+            .Add("% Downloaded", 150)
+            .Add("Status", 125)
+            .Item(0).DisplayIndex = 0
+            .Item(1).DisplayIndex = 1
+            .Item(2).DisplayIndex = 2
+            .Item(3).DisplayIndex = 3
+            .Item(4).DisplayIndex = 4
+
+        End With
+        ' Title takes whatever width the other columns leave, minus 25. For a 1000-pixel list:
+        ' 1000 - (90 + 80 + 150 + 125) - 25 = 530. Saved widths from the config file can override
+        ' this later.
+        ListView_download.Columns.Item(1).Width = ListView_download.Width - ListView_download.Columns.Item(0).Width - _
+                                                  ListView_download.Columns.Item(2).Width - ListView_download.Columns.Item(3).Width - _
+                                                  ListView_download.Columns.Item(4).Width - 25
+
+    End Sub
+
+    Private Sub Init_Create_ListView_Log()
+
+        ListView_log = New ListViewNoFlicker
+        ListView_log.Parent = Panel_Log
+        ListView_log.Location = New Point(23, 60)
+        ListView_log.Size = New Point(760, 480)
+        ListView_log.GridLines = True
+        ListView_log.View = View.Details
+        ListView_log.HeaderStyle = ColumnHeaderStyle.Nonclickable
+        ListView_log.FullRowSelect = True
+        ListView_log.MultiSelect = False
+        ListView_log.HideSelection = False
+        ListView_log.Font = Font_Regular
+        ListView_log.Anchor = AnchorStyles.Top Or AnchorStyles.Bottom Or AnchorStyles.Left Or AnchorStyles.Right
+        ListView_log.ShowItemToolTips = True
+        With ListView_log.Columns
+
+            .Add("Date", 150)
+            .Add("User", 130)
+            .Add("Event", 430)
+            .Item(0).DisplayIndex = 0
+            .Item(1).DisplayIndex = 1
+            .Item(2).DisplayIndex = 2
+
+        End With
+
+    End Sub
+
+    Private Sub Init_ConfigFile()
+
+        Dim str As String
+        Dim str2 As String
+
+        ' The default config is copied only when the user's copy is missing, so an existing file
+        ' is never overwritten.
+        If Directory.Exists(Dir_Roaming + "\Evvibex") Then
+            If Not File.Exists(Dir_Roaming + "\Evvibex\Config.txt") Then
+                First_startup = True
+                File.Copy(Dir_Default + "\Config.txt", Dir_Roaming + "\Evvibex\Config.txt")
+            End If
+        Else
+            First_startup = True
+            Directory.CreateDirectory(Dir_Roaming + "\Evvibex")
+            File.Copy(Dir_Default + "\Config.txt", Dir_Roaming + "\Evvibex\Config.txt")
+        End If
+
+        ComboBox_language.Items.Clear()
+        My.Forms.Form_Startup.ComboBox_language_startup.Items.Clear()
+
+        Dim dirInfo2 As New IO.DirectoryInfo(Dir_Languages)
+        For Each item As System.IO.FileInfo In dirInfo2.GetFiles("*.txt")
+
+            ' Drops the text after the last dot, so "English.txt" is listed as "English".
+            Dim StrCurrentFile As String = Strings.Left(item.Name, InStrRev(item.Name, ".") - 1)
+            ComboBox_language.Items.Add(StrCurrentFile)
+
+        Next
+        TreeView_options.SelectedNode = TreeView_options.Nodes.Item(0)
+
+
+        Dim reader As New System.IO.StreamReader(Dir_Roaming + "\Evvibex\Config.txt")
+        'loop all lines until end of file
+        str = reader.ReadLine
+        While (str IsNot Nothing)
+
+            ' The whole line is lowercased, so values such as paths, the nickname and search
+            ' history come back in lowercase.
+            str = LCase(str.Trim())
+            If str.Length > 0 And InStr(str, "=") <> 0 Then
+
+                ' The value is everything after the first "=", so it may itself contain "=":
+                ' "a=b=c" gives key "a" and value "b=c".
+                str2 = Strings.Right(str, Len(str) - InStr(str, "="))
+
+                ' Unknown keys are skipped. A repeated key overrides the earlier value, except
+                ' searchhistory, which adds its entries again. A malformed value for a CBool, CInt
+                ' or CDate key throws and stops the rest of the load.
+                Select Case Strings.Left(str, InStr(str, "=") - 1)
+
+                    Case "version"
+                        ConfigFileVersion = str2
+
+                    Case "autosortservers"
+                        CheckBox_sortservers.Checked = CBool(str2)
+                    Case "searchhistorynumber"
+                        ComboBox_searchhistorynumber.Text = str2
+
+                    Case "searchhistory"
+                        Dim parts() As String = Split(str2, ",")
+                        For x As Integer = 0 To UBound(parts)
+
+                            ' An empty string equals Nothing here, so blank and whitespace-only
+                            ' entries are skipped. Entries that are kept are added untrimmed.
+                            If Not Trim(parts(x)) = Nothing Then
+
+                                ComboBox_search.Items.Add(parts(x))
+
+                            End If
+
+                        Next
+
+                    Case "language"
+                        Load_Language(str2)
+
+                    Case "downloaddir"
+                        TextBox_downloaddir.Text = str2
+
+                    Case "autoclearsong"
+                        CheckBox_clearsong.Checked = CBool(str2)
+                    Case "useexternalplayer"
+                        CheckBox_externalplayer.Checked = CBool(str2)
+
+                    Case "externalplayerpath"
+                        TextBox_externalplayer.Text = str2
+
+                    Case "playsounds"
+                        CheckBox_playsounds.Checked = CBool(str2)
+
+                    Case "resume"
+                        CheckBox_Resume.Checked = CBool(str2)
+
+                    Case "convertunderscore"
+                        CheckBox_convertunderscore.Checked = CBool(str2)
+
+                    Case "quitconfirmation"
+                        CheckBox_quitconfirmation.Checked = CBool(str2)
+
+                    Case "logging"
+                        CheckBox_Log.Checked = CBool(str2)
+
+                    Case "autoupdate"
+                        CheckBox_AutoUpdate.Checked = CBool(str2)
+                    Case "lastupdatecheck"
+                        LastUpdateCheck = CDate(str2)
+
+                    Case "panel_width"
+                        Me.Width = CInt(str2)
+
+                    Case "panel_height"
+                        Me.Height = CInt(str2)
+
+                    Case "panel_windowstate"
+                        ' The number is cast to FormWindowState: 0 Normal, 1 Minimized, 2
+                        ' Maximized.
+                        WindowState = CInt(str2)
+
+                    Case "panel_left"
+                        ' An empty value leaves the window where it is.
+                        If Not str2 = Nothing Then
+                            Me.Left = str2
+                        End If
+                    Case "panel_top"
+                        If Not str2 = Nothing Then
+                            Me.Top = str2
+                        End If
+
+                    Case "download_column0_width"
+                        ListView_download.Columns(0).Width = CInt(str2)
+                    Case "download_column1_width"
+                        ListView_download.Columns(1).Width = CInt(str2)
+                    Case "download_column2_width"
+                        ListView_download.Columns(2).Width = CInt(str2)
+                    Case "download_column3_width"
+                        ListView_download.Columns(3).Width = CInt(str2)
+                    Case "download_column4_width"
+                        ListView_download.Columns(4).Width = CInt(str2)
+
+                    Case "search_method"
+
+                        ' Any value other than CSE_User_Alternate selects the normal search.
+                        If Not LCase(str2) = CSE_User_Alternate Then
+                            RadioButton_SearchNormal.Checked = True
+                        Else
+                            RadioButton_SearchCSE.Checked = True
+                        End If
+
+                    Case "show_dl_search_tab"
+
+                        CheckBox_DownloadTab.Checked = CBool(str2)
+                        ' Album art depends on the download tab, so it is disabled when the tab is
+                        ' off.
+                        If CheckBox_DownloadTab.Checked = False Then
+                            CheckBox_AlbumArt.Enabled = False
+                        End If
+
+                    Case "interface_color"
+
+                        ' Colours are stored as signed 32-bit ARGB integers. For example,
+                        ' -16777216 is opaque black.
+                        Label_InterfaceColor.BackColor = Color.FromArgb(CInt(str2))
+
+                    Case "font_color"
+
+                        Label_FontSample.ForeColor = Color.FromArgb(CInt(str2))
+
+                    Case "requested_color"
+
+                        Label_RequestedSample.ForeColor = Color.FromArgb(CInt(str2))
+
+                    Case "display_albumart"
+
+                        CheckBox_AlbumArt.Checked = CBool(str2)
+
+                    Case "albumart_height"
+
+                        DL_height = CInt(str2)
+
+                    Case "filetype"
+
+                        Current_FileType = CInt(str2)
+
+                    Case "nickname"
+                        Nickname = str2
+
+                End Select
+
+            End If
+
+            str = reader.ReadLine
+        End While
+
+        reader.Close()
+        reader.Dispose()
+
+        ' Draws the outline around the magnifier and the search box. It starts 2 px left of the
+        ' icon and ends at the box's right edge. With the icon at left 10, width 20 and the box at
+        ' left 34, width 200: width = 200 + 20 + 4 + 2 = 226, spanning x 8 to 234.
+        RectangleShape_search.SetBounds(PictureBox_mag.Left - 2, PictureBox_mag.Top - 1, ComboBox_search.Width + PictureBox_mag.Width + (ComboBox_search.Left - PictureBox_mag.Right + 2), PictureBox_mag.Height + 1)
+
+        Tab_Layout_Refresh()
+        Refresh_Interface_color()
+        ' Re-applied because the list took the font colour at creation, before the config file
+        ' could change it.
+        ListView_download.ForeColor = Label_FontSample.ForeColor
+        AxWindowsMediaPlayer.settings.volume = 100
+        Playlist = AxWindowsMediaPlayer.newPlaylist("Playlist", "")
+
+    End Sub
+
+#End Region
+
+End Class

@@ -1,0 +1,55 @@
+Partial Class Panel
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Button_edit_servers As System.Windows.Forms.Button
+    Friend WithEvents ToolStripStatusLabel_server As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents CheckBox_convertunderscore As System.Windows.Forms.CheckBox
+    Friend WithEvents PictureBox_about As System.Windows.Forms.PictureBox
+    Friend WithEvents Label_version As System.Windows.Forms.Label
+    Friend WithEvents Label_news As System.Windows.Forms.Label
+    Friend WithEvents RichTextBox_news As System.Windows.Forms.RichTextBox
+    Friend WithEvents Button_restoredefault As System.Windows.Forms.Button
+    Friend WithEvents Button_Search As System.Windows.Forms.Button
+    Friend WithEvents TabControl_Results As System.Windows.Forms.TabControl
+    Friend WithEvents Timer_LastSearch As System.Windows.Forms.Timer
+    Friend WithEvents ToolStripStatusLabel_servername As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ToolStripStatusLabel_Channel As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ToolStripDropDownButton_Channel As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents ShapeContainer1 As Microsoft.VisualBasic.PowerPacks.ShapeContainer
+    Friend WithEvents RectangleShape_search As Microsoft.VisualBasic.PowerPacks.RectangleShape
+    Friend WithEvents ImageList1 As System.Windows.Forms.ImageList
+    Friend WithEvents Label_CMD As System.Windows.Forms.Label
+    Friend WithEvents ContextMenuStrip_Results As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents ToolStripMenuItem_Download As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripMenuItem_AddToFavorites As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem_AddToBlacklist As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ContextMenuStrip_Downloads As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripMenuItem_AddToFavorites2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem_AddToBlacklist2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem_Play As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ImageListFavorites As System.Windows.Forms.ImageList
+    Friend WithEvents ToolStripMenuItem_Remove As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents BackgroundWorker_DCCchat As System.ComponentModel.BackgroundWorker
+    Friend WithEvents Timer_DCCchat As System.Windows.Forms.Timer
+    Friend WithEvents GroupBox_SearchMethod As System.Windows.Forms.GroupBox
+    Friend WithEvents RadioButton_SearchCSE As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton_SearchNormal As System.Windows.Forms.RadioButton
+    Friend WithEvents ToolStripMenuItem_MarkAsUnrequested As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LinkLabel_Homepage As System.Windows.Forms.LinkLabel
+    Friend WithEvents Button_Connect As System.Windows.Forms.Button
+    Friend WithEvents Timer_LastRequest As System.Windows.Forms.Timer
+    Friend WithEvents CheckBox_AutoUpdate As System.Windows.Forms.CheckBox
+    Friend WithEvents Button_SearchForUpdate As System.Windows.Forms.Button
+    Friend WithEvents Label_Downloads As System.Windows.Forms.Label
+    Friend WithEvents Label_CSEisOffline As System.Windows.Forms.Label
+    Friend WithEvents PictureBox_mag As System.Windows.Forms.PictureBox
+    Friend WithEvents Timer_DrawX As System.Windows.Forms.Timer
+    Friend WithEvents PictureBox_Download As System.Windows.Forms.PictureBox
+    Friend WithEvents Timer_QueueInfo As System.Windows.Forms.Timer
+    Friend WithEvents CheckBox_ShowAllText As System.Windows.Forms.CheckBox
+    Friend WithEvents Panel_Interface As System.Windows.Forms.Panel
+    Friend WithEvents Label_Interface As System.Windows.Forms.Label
+    Friend WithEvents CheckBox_DownloadTab As System.Windows.Forms.CheckBox
+End Class

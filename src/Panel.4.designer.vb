@@ -1,0 +1,49 @@
+Partial Class Panel
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents CheckBox_quitconfirmation As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBox_playsounds As System.Windows.Forms.CheckBox
+    Friend WithEvents Label_language As System.Windows.Forms.Label
+    Friend WithEvents ComboBox_language As System.Windows.Forms.ComboBox
+    Friend WithEvents Label_FontSample As System.Windows.Forms.Label
+    Friend WithEvents Label_RequestedSample As System.Windows.Forms.Label
+    Friend WithEvents GroupBox_InterfaceColors As System.Windows.Forms.GroupBox
+    Friend WithEvents Label_InterfaceColor As System.Windows.Forms.Label
+    Friend WithEvents Button_RestoreColors As System.Windows.Forms.Button
+    Friend WithEvents ContextMenuStrip_Server As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents ToolStripMenuItem_ConnectToNextServer As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem_ViewServerList As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PictureBox_AlbumArt As System.Windows.Forms.PictureBox
+    Friend WithEvents BackgroundWorker_AlbumArt As System.ComponentModel.BackgroundWorker
+    Friend WithEvents CheckBox_AlbumArt As System.Windows.Forms.CheckBox
+    Friend WithEvents Button_ColorSave As System.Windows.Forms.Button
+    Friend WithEvents Button_ColorLoad As System.Windows.Forms.Button
+    Friend WithEvents Panel_SplitSearch As System.Windows.Forms.Panel
+    Friend WithEvents BackgroundWorker_splitter As System.ComponentModel.BackgroundWorker
+    Friend WithEvents ToolStripMenuItem_SongList As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents BackgroundWorker_songlists As System.ComponentModel.BackgroundWorker
+    Friend WithEvents Timer_Filter As System.Windows.Forms.Timer
+    Friend WithEvents BackgroundWorker_Filter As System.ComponentModel.BackgroundWorker
+    Friend WithEvents ToolStripMenuItem_SongList2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Panel_Log As System.Windows.Forms.Panel
+    Friend WithEvents Label_Log As System.Windows.Forms.Label
+    Friend WithEvents Button_ClearLog As System.Windows.Forms.Button
+    Friend WithEvents CheckBox_Log As System.Windows.Forms.CheckBox
+    Friend WithEvents Button_FindLog As System.Windows.Forms.Button
+    Friend WithEvents TextBox_FindLog As System.Windows.Forms.TextBox
+    Friend WithEvents ComboBox_FileType As System.Windows.Forms.ComboBox
+    Friend WithEvents BackgroundWorker_Update As System.ComponentModel.BackgroundWorker
+    Friend WithEvents TabPage_lists As System.Windows.Forms.TabPage
+    Friend WithEvents Label_blacklistdesc As System.Windows.Forms.Label
+    Friend WithEvents Label_favoritesdesc As System.Windows.Forms.Label
+    Friend WithEvents Button_songlists_update As System.Windows.Forms.Button
+    Friend WithEvents Button_songlists_view As System.Windows.Forms.Button
+    Friend WithEvents Button_songlists_remove As System.Windows.Forms.Button
+    Friend WithEvents Label_songlists As System.Windows.Forms.Label
+    Friend WithEvents ListView_songlists As System.Windows.Forms.ListView
+    Friend WithEvents ColumnHeader_User As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader_Status As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader_Songs As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader_Date As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader_Size As System.Windows.Forms.ColumnHeader
+End Class
