@@ -20,7 +20,35 @@ Partial Public Class Panel
 
 #Region "Startup"
 
-    Private Sub Panel_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Panel_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+
+        ' A second start of the program opens no second window.
+        Dim MutexCreated As Boolean
+        EvvibexMutex = New System.Threading.Mutex(True, "Evvibex", MutexCreated)
+        If Not MutexCreated Then End
+
+        Dir_Roaming = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData)
+        Dir_Default = Application.StartupPath & "\Default"
+        Dir_Languages = Application.StartupPath & "\Languages"
+        Dir_Sounds = Application.StartupPath & "\Sounds"
+        Dir_News = Application.StartupPath & "\News"
+        Dir_Songlists = Dir_Roaming & "\Evvibex\Songlists"
+        ReDim IRC_Colors_Array(15)
+        Search_Array = New List(Of TabPageSearch)
+        Channel_Joined_Array = New List(Of String)
+        Console_History = New List(Of String)
+        FileType_Music = New List(Of String)(New String() {".mp3", ".wma", ".ogg", ".wav", "flac", ".m4a", ".aac"})
+        FileType_Video = New List(Of String)(New String() {".avi", ".mpg", ".mp4", ".mkv", ".wmv", ".mov", "mpeg"})
+        FileType_Image = New List(Of String)(New String() {".jpg", ".gif", ".png", ".bmp", "jpeg"})
+        FileType_Documents = New List(Of String)(New String() {".txt", ".pdf", ".doc", "docx", ".rtf", ".nfo"})
+        Font_Italic = New Font("Calibri", 9.75!, FontStyle.Italic)
+        Font_Regular = New Font("Calibri", 9.75!, FontStyle.Regular)
+        Font_Percent_Progressbar = New Font("Calibri", 8.25!, FontStyle.Bold)
+        WC = New System.Net.WebClient
+        TCPserver = New System.Net.Sockets.TcpClient
+        DCCchat = New System.Net.Sockets.TcpClient
+        CurrentServerIndex = -1
+        CurrentChannelIndex = -1
 
         ' The form stays hidden while settings load, so window size, position and colours from the
         ' config file are applied before it is first drawn.

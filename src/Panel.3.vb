@@ -663,7 +663,7 @@ Partial Public Class Panel
                 ' give a start of 150000. If no CR follows, InStr returns 0, so the start becomes
                 ' 1 and the whole text is kept. The LF after the CR stays at the front and is read
                 ' below as an empty line, which is skipped.
-                Dim FirstLoggedLine As Integer = InStr((Len(fileContent) / 4), fileContent, vbCr) + 1
+                Dim FirstLoggedLine As Integer = InStr((Len(fileContent) \ 4), fileContent, vbCr) + 1
                 Dim SW As New StreamWriter(Dir_Roaming & "\Evvibex\Log.txt")
                 SW.WriteLine(Mid(fileContent, FirstLoggedLine))
                 SW.Close()

@@ -11,7 +11,7 @@ Partial Public Class Panel
                 Try
                     BackgroundWorker_Update.RunWorkerAsync()
                     If ForceUpdate Then
-                        Form_Update.Text = CurrentLanguage.News_Title
+                        Form_Update.Text = CurrentLanguage.Update_Title
                         Form_Update.Label_Update.Text = CurrentLanguage.TextBox_Update_SearchingForUpdate
                         Form_Update.ProgressBar_Update.Value = 0
                         Form_Update.ProgressBar_Update.Style = ProgressBarStyle.Marquee
@@ -78,7 +78,7 @@ Partial Public Class Panel
         End If
     End Sub
 
-    Private Sub DownloadUpdateCompleted()
+    Private Sub DownloadUpdateCompleted() Handles WC.DownloadFileCompleted
         If ForceUpdate Then
             Form_Update.ProgressBar_Update.Style = ProgressBarStyle.Blocks
             Form_Update.Button_Update.BackgroundImage = My.Resources.button
@@ -225,7 +225,7 @@ Partial Public Class Panel
         SW.Dispose()
     End Sub
 
-    Private Sub Panel_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub Panel_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         If CheckBox_quitconfirmation.Checked = False Or (UpdatePending And ForceUpdate) Or RestoreDefaultPending Then
             Close_Application()
         Else
@@ -237,7 +237,9 @@ Partial Public Class Panel
         End If
     End Sub
 
-    Private Sub Panel_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs)
+    Private Sub Panel_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        EvvibexMutex.ReleaseMutex()
+        EvvibexMutex.Close()
         If UpdatePending Then
             If File.Exists(Environment.ExpandEnvironmentVariables("%TEMP%") & "\" & WebsiteVersion) Then
                 If ForceUpdate Then

@@ -475,6 +475,7 @@ Partial Public Class Panel
                                                 CSEChannelInfo = ""
                                                 Timer_DCCchat_pause.Stop()
                                                 Timer_DCCchat.Start()
+                                                Timer_idle.Start()
                                                 Exit Sub
                                             End If
 

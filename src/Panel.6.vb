@@ -10,12 +10,6 @@ Partial Public Class Panel
     Inherits System.Windows.Forms.Form
 
 
-    Private Declare Auto Function PlaySound Lib "winmm.dll" ( _
-      ByVal pszSound As String, _
-      ByVal hmod As IntPtr, _
-      ByVal fdwSound As Integer) _
-    As Boolean
-
     Private Sub Timer_download_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer_download.Tick
         Try
 
@@ -87,11 +81,11 @@ Partial Public Class Panel
 
                                     If DL_Array(i).IsSonglist = True Then
                                         ' Song lists arrive in the temp folder and are stored as
-                                        ' the lowercased user name plus ".txt" in Dir_Songlists,
+                                        ' the lowercased user name plus "-.txt" in Dir_Songlists,
                                         ' replacing an older list.
                                         Dim TempFile As String = PathInside(System.Environment.ExpandEnvironmentVariables("%TEMP%"), DL_Array(i).Filename)
-                                        Dim SongListTarget As String = PathInside(Dir_Songlists, LCase(DL_Array(i).Username) & ".txt")
-                                        If Right(LCase(DL_Array(i).Filename), 4) = ".txt" Then
+                                        Dim SongListTarget As String = PathInside(Dir_Songlists, LCase(DL_Array(i).Username) & "-.txt")
+                                        If Strings.Right(LCase(DL_Array(i).Filename), 4) = ".txt" Then
                                             System.IO.File.Copy(TempFile, SongListTarget, True)
                                             System.IO.File.Delete(TempFile)
                                         Else 'zip-file

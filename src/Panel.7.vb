@@ -1008,13 +1008,13 @@ Partial Class Panel
 
 
         Dim k As Integer
-        ' Sub-item 3 of each song list row holds the online or offline text. Rows showing anything
-        ' else are left unchanged, and every row must have at least four sub-items.
+        ' Sub-item 1 (the Status column) of each song list row holds the online or offline text. Rows
+        ' showing anything else are left unchanged, and every row must have at least two sub-items.
         For k = 0 To ListView_songlists.Items.Count - 1
-            If ListView_songlists.Items.Item(k).SubItems.Item(3).Text = PreviousLanguage.SongList_Online Then
-                ListView_songlists.Items.Item(k).SubItems.Item(3).Text = CurrentLanguage.SongList_Online
-            ElseIf ListView_songlists.Items.Item(k).SubItems.Item(3).Text = PreviousLanguage.SongList_Offline Then
-                ListView_songlists.Items.Item(k).SubItems.Item(3).Text = CurrentLanguage.SongList_Offline
+            If ListView_songlists.Items.Item(k).SubItems.Item(1).Text = PreviousLanguage.SongList_Online Then
+                ListView_songlists.Items.Item(k).SubItems.Item(1).Text = CurrentLanguage.SongList_Online
+            ElseIf ListView_songlists.Items.Item(k).SubItems.Item(1).Text = PreviousLanguage.SongList_Offline Then
+                ListView_songlists.Items.Item(k).SubItems.Item(1).Text = CurrentLanguage.SongList_Offline
             End If
         Next
 

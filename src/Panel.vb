@@ -70,8 +70,8 @@ Partial Public Class Panel
     ''' <summary>
     ''' These are Public fields, so other forms can read and change the update state directly.
     ''' </summary>
-    Public UpdateServerPath As String
-    Public UpToDate_File As String
+    Public UpdateServerPath As String = My.Settings.UpdateServerPath
+    Public UpToDate_File As String = My.Settings.UpToDate_File
     Public ForceUpdate As Boolean
     Public UpdatePending As Boolean
     Public WebsiteVersion As String

@@ -50,7 +50,7 @@ Public Class TabPageSearch
         ListViewResults.Anchor = (System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left) Or (System.Windows.Forms.AnchorStyles.Right)
         ListViewResults.ShowItemToolTips = True
 
-        ColumnHeaderCollection_search = New ListView.ColumnHeaderCollection(ListViewResults)
+        ColumnHeaderCollection_search = ListViewResults.Columns
         If Panel.CurrentLanguage.Language_name Is Nothing Then
             ColumnHeaderCollection_search.Add("F #", 60)
             ColumnHeaderCollection_search.Add("User", 90)

@@ -43,6 +43,33 @@ Namespace My
                 Return defaultInstance
             End Get
         End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://127.0.0.1:8000/")>  _
+        Public ReadOnly Property UpdateServerPath() As String
+            Get
+                Return CType(Me("UpdateServerPath"),String)
+            End Get
+        End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("uptodate.txt")>  _
+        Public ReadOnly Property UpToDate_File() As String
+            Get
+                Return CType(Me("UpToDate_File"),String)
+            End Get
+        End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("AlbumArt")>  _
+        Public ReadOnly Property AlbumArt_Folder() As String
+            Get
+                Return CType(Me("AlbumArt_Folder"),String)
+            End Get
+        End Property
     End Class
 End Namespace
 
