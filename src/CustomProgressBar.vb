@@ -5,7 +5,7 @@ Public Class CustomProgressBar
     Inherits System.Windows.Forms.Control
 
     Private _Value As Integer
-    Private _ProgressBarColor As Color = Color.Green
+    Private _ProgressBarColor As Color = Color.DodgerBlue
 
     Sub New()
         Me.SetStyle(ControlStyles.OptimizedDoubleBuffer Or ControlStyles.AllPaintingInWmPaint Or ControlStyles.UserPaint, True)

@@ -4,9 +4,10 @@ Partial Public Class Panel
 
     Private Sub BackgroundWorker_DCCchat_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker_DCCchat.DoWork
         'Connect to the chat the CSE service offered
-        DCCchat = New System.Net.Sockets.TcpClient
-        DCCchat.Connect(DCCchatIP, CInt(DCCchatPort))
-        DCCchatWriter = New System.IO.StreamWriter(DCCchat.GetStream)
+        Dim Chat As New System.Net.Sockets.TcpClient
+        Chat.Connect(DCCchatIP, CInt(DCCchatPort))
+        DCCchatWriter = New System.IO.StreamWriter(Chat.GetStream)
+        DCCchat = Chat
     End Sub
 
     Private Sub BackgroundWorker_DCCchat_RunWorkerCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker_DCCchat.RunWorkerCompleted

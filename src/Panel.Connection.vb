@@ -66,7 +66,7 @@ Partial Public Class Panel
 
         Dim FirstServer As Server_list = Array(Index)
 
-        ' Everything above Index moves one place down.
+        ' The servers before Index move one place down.
         For i As Integer = 0 To Index - 1
             Array(Index - i) = Array(Index - i - 1)
         Next
@@ -231,31 +231,29 @@ Partial Public Class Panel
     End Sub
 
     Private Sub Button_edit_servers_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_edit_servers.Click
-
-        Dim CurrentName As String = Server_Array(CurrentServerIndex).name
-
-        Edit_File(Dir_Roaming & "\Evvibex\Servers.txt")
-        CurrentServerIndex = -1
-        Init_ServerList(False)
-        ' The connected server is found again by name in the list read back; when it is gone, the
-        ' first server stands for it.
-        CurrentServerIndex = 0
-        For i As Integer = 0 To UBound(Server_Array) - 1
-            If Server_Array(i).name = CurrentName Then CurrentServerIndex = i
-        Next
-
+        Edit_File(Dir_Roaming & "\Evvibex\Servers.txt", Sub()
+            ' The connected server is found again by name in the list read back; when it is gone,
+            ' the first server stands for it.
+            Dim CurrentName As String = Server_Array(CurrentServerIndex).name
+            CurrentServerIndex = -1
+            Init_ServerList(False)
+            CurrentServerIndex = 0
+            For i As Integer = 0 To UBound(Server_Array) - 1
+                If Server_Array(i).name = CurrentName Then CurrentServerIndex = i
+            Next
+        End Sub)
     End Sub
 
     Private Sub Button_edit_channels_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_edit_channels.Click
-        Edit_File(Dir_Roaming & "\Evvibex\Channels.txt")
-        Init_ChannelList(False)
+        Edit_File(Dir_Roaming & "\Evvibex\Channels.txt", Sub() Init_ChannelList(False))
     End Sub
 
-    ' Runs the text editor on File and waits until it is closed.
-    Private Sub Edit_File(ByVal File As String)
+    ' Runs the text editor on File; ReadBack runs on the form's thread once the editor is closed.
+    Private Sub Edit_File(ByVal File As String, ByVal ReadBack As EventHandler)
         Dim Editor As Process = Process.Start("notepad.exe", Chr(34) & File & Chr(34))
-        Editor.WaitForExit()
-        Editor.Dispose()
+        Editor.SynchronizingObject = Me
+        Editor.EnableRaisingEvents = True
+        AddHandler Editor.Exited, ReadBack
     End Sub
 
     Private Sub Button_sendconsolecommand_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_sendconsolecommand.Click

@@ -54,11 +54,11 @@ Partial Public Class Panel
 
     Private Sub Draw_X()
         'Close button and search indicator back over their tab header
-        For i As Integer = 0 To Search_Array.Count - 1
+        For i As Integer = 0 To TabControl_Results.TabCount - 1
             Dim TabRect As Rectangle = TabControl_Results.GetTabRect(i)
             Search_Array(i).SearchIndicator.SetBounds(TabRect.Left + 1, TabControl_Results.Top + 6, 16, 9)
             Search_Array(i).ButtonCloseTab.SetBounds(TabRect.Right - 20, TabControl_Results.Top + 3, 16, 16)
-            If Search_Array.Count <= 1 Then
+            If TabControl_Results.TabCount <= 1 Then
                 Search_Array(i).ButtonCloseTab.BackgroundImage = My.Resources.CloseButtonGrayed
                 Search_Array(i).ButtonCloseTab.Enabled = False
             Else
@@ -143,7 +143,7 @@ Partial Public Class Panel
 
         'Every tab whose search this answers
         For Each Tab As TabPageSearch In Search_Array
-            If Tab.CSEsearch = IsCSE And Not Tab.IsSonglist And Tab.Keywords <> "" And (Tab.Filetype = 0 Or Tab.Filetype = Result.FileType) Then
+            If Not Tab.IsSonglist And Tab.Keywords <> "" And (Tab.Filetype = 0 Or Tab.Filetype = Result.FileType) Then
                 If Answers_Search(Tab, Result) Then
                     If IsCSE Then Result.Channel = CSEChannelInfo Else Result.Channel = Tab.Channel
                     Result.Filter_Found = Filter_Match(Result, Tab.Filter)
@@ -245,6 +245,7 @@ Partial Public Class Panel
                 Button_download.BackColor = Color.LightGray
             End If
         End If
+        'Headers move with the selection
         Timer_DrawX.Start()
     End Sub
 

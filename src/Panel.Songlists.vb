@@ -59,8 +59,8 @@ Partial Public Class Panel
     End Sub
 
     ''' <summary>
-    ''' Adds a download entry for the user's list; the request paths send "@user" for it once its
-    ''' channel is joined, else a whois finds the channel (the 319 branch of Timer_idle_Tick).
+    ''' Adds a download entry for the user's list and asks for it ("@user") in his channel when
+    ''' that is joined; else a whois finds his channel and the 319 branch of Timer_idle_Tick asks.
     ''' </summary>
     Private Sub Request_SongList(ByVal User As String, ByVal Channel As String)
         If DL_Array Is Nothing Then
@@ -92,7 +92,10 @@ Partial Public Class Panel
 
         If Channel_Joined_Array.Contains(LCase(Channel)) Then
             DL_Array(i).Channel = Channel
-            Timer_LastRequest.Start()
+            irc_sendcommand("privmsg " & Channel & " :@" & User)
+            DL_Array(i).Requested = True
+            DL_Array(i).Status = CurrentLanguage.Download_requested
+            ListView_download.Items(i).SubItems(4).Text = DL_Array(i).Status
         Else
             irc_sendcommand("whois " & User)
         End If
@@ -161,7 +164,8 @@ Partial Public Class Panel
 
         'The stored list in the Lists tab, with its date and size
         Dim FS As New IO.FileInfo(SongListFile)
-        Dim Row As ListViewItem = ListView_songlists.FindItemWithText(LCase(Tab.Username), False, 0, False)
+        Dim Row As ListViewItem = Nothing
+        If ListView_songlists.Items.Count > 0 Then Row = ListView_songlists.FindItemWithText(LCase(Tab.Username), False, 0, False)
         If Row Is Nothing Then
             Row = ListView_songlists.Items.Add(LCase(Tab.Username))
             Row.SubItems.AddRange(New String() {"", "", "", "", "", ""})

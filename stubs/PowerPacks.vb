@@ -70,28 +70,32 @@ Namespace Global.Microsoft.VisualBasic.PowerPacks
     End Class
 
     ''' <summary>
-    ''' Covers its parent and draws its shapes, so the controls beside it show through where no
-    ''' shape lies: it sits behind its siblings and paints only the shapes.
+    ''' Draws its shapes on its parent's background, behind the parent's controls; the container
+    ''' itself stays hidden.
     ''' </summary>
     Public Class ShapeContainer
         Inherits UserControl
 
         Public ReadOnly Property Shapes As ShapeCollection
+        Private Host As Control
 
         Public Sub New()
             Shapes = New ShapeCollection(Me)
-            Dock = DockStyle.Fill
-            SetStyle(ControlStyles.SupportsTransparentBackColor Or ControlStyles.OptimizedDoubleBuffer, True)
-            BackColor = Color.Transparent
+            Visible = False
         End Sub
 
         Protected Overrides Sub OnParentChanged(ByVal e As EventArgs)
             MyBase.OnParentChanged(e)
-            If Parent IsNot Nothing Then SendToBack()
+            If Host IsNot Nothing Then RemoveHandler Host.Paint, AddressOf Host_Paint
+            Host = Parent
+            If Host IsNot Nothing Then AddHandler Host.Paint, AddressOf Host_Paint
         End Sub
 
-        Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
-            MyBase.OnPaint(e)
+        Public Shadows Sub Invalidate()
+            If Host IsNot Nothing Then Host.Invalidate()
+        End Sub
+
+        Private Sub Host_Paint(ByVal sender As Object, ByVal e As PaintEventArgs)
             For Each s As Shape In Shapes
                 s.Draw(e.Graphics)
             Next

@@ -17,6 +17,10 @@ Namespace Global.WMPLib
         Sub clear()
     End Interface
 
+    Public Interface IWMPControls
+        Sub play()
+    End Interface
+
     Public Class WMPSettings
         Public Property volume As Integer
     End Class
@@ -80,9 +84,40 @@ Namespace Global.AxWMPLib
         Public ReadOnly Property settings As New WMPLib.WMPSettings
         Public Property OcxState As AxHost.State
 
+        Public Property currentPlaylist As WMPLib.IWMPPlaylist
+        Public ReadOnly Property Ctlcontrols As WMPLib.IWMPControls
+
+        Public Sub New()
+            Ctlcontrols = New Controls(Me)
+        End Sub
+
         Public Function newPlaylist(ByVal bstrName As String, ByVal bstrURL As String) As WMPLib.IWMPPlaylist
             Return New WMPLib.WMPPlaylist
         End Function
+
+        Public Function newMedia(ByVal bstrURL As String) As WMPLib.IWMPMedia
+            Return New WMPLib.WMPMedia(bstrURL)
+        End Function
+
+        ' play shows the names of the current playlist's files in place of playing them
+        Private Class Controls
+            Implements WMPLib.IWMPControls
+
+            Private ReadOnly Player As AxWindowsMediaPlayer
+
+            Public Sub New(ByVal player As AxWindowsMediaPlayer)
+                Me.Player = player
+            End Sub
+
+            Public Sub play() Implements WMPLib.IWMPControls.play
+                Dim Names As New List(Of String)
+                For i As Integer = 0 To Player.currentPlaylist.count - 1
+                    Names.Add(Player.currentPlaylist.Item(i).name)
+                Next
+                Player.Text = String.Join(", ", Names)
+                Player.Visible = True
+            End Sub
+        End Class
 
         Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
         End Sub

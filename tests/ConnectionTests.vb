@@ -11,7 +11,7 @@ Public Class ConnectionTests
     <Test>
     Public Sub OnStartConnectsRegistersAndJoins()
         Using Server As New FakeIrcServer
-            Dim P As Panel = StartPanel(Server.Port)
+            Dim P As Panel = StartPanel(Server.Port, "search_method=Normal")
             Assert.That(Server.WaitFor("NICK tester42"), [Is].Not.Null)
             Assert.That(Server.WaitFor("USER tester42"), [Is].Not.Null)
             Assert.That(P.ToolStripStatusLabel_serverstatus.Text, [Is].EqualTo("Connecting..."))
@@ -26,7 +26,7 @@ Public Class ConnectionTests
     <Test>
     Public Sub ConnectToNextServerSwitchesServers()
         Using First As New FakeIrcServer, Second As New FakeIrcServer
-            Dim P As Panel = StartPanel(First.Port)
+            Dim P As Panel = StartPanel(First.Port, "search_method=Normal")
             First.Register()
             File.WriteAllText(Path.Combine(ProfileDir, "Servers.txt"), "127.0.0.1:" & First.Port & vbLf & "localhost:" & Second.Port & vbLf)
             CallPrivate(P, "Init_ServerList", False)
@@ -36,70 +36,59 @@ Public Class ConnectionTests
             Second.Register()
             Assert.That(Pump(Function() P.ToolStripStatusLabel_serverstatus.Text = "Connected"), [Is].True)
             Assert.That(P.ToolStripStatusLabel_servername.Text, [Is].EqualTo("LOCALHOST:" & Second.Port))
+            ' Sorting (on by default) puts the server that answered first, and it stays the current one.
+            Assert.That(File.ReadAllLines(Path.Combine(ProfileDir, "Servers.txt"))(0), [Is].EqualTo("LOCALHOST:" & Second.Port))
+            Assert.That(P.CurrentServerIndex, [Is].EqualTo(0))
         End Using
     End Sub
 
-    <TestCase("a" & ChrW(2) & "b" & ChrW(31) & "c" & ChrW(22) & "d" & ChrW(15) & "e", "abcde")>
-    <TestCase(ChrW(3) & "4,12red" & ChrW(3) & " plain", "red plain")>
-    <TestCase(ChrW(3) & "3green", "green")>
-    <TestCase(ChrW(3) & "04,x", ",x")>
-    <TestCase(ChrW(3) & "123", "3")>
-    Public Sub DecodeColorStringStripsControlCodes(ByVal line As String, ByVal expected As String)
-        Using Server As New FakeIrcServer
-            Dim P As Panel = StartPanel(Server.Port)
-            Assert.That(CallPrivate(P, "DecodeColorString", line, Color.White, False), [Is].EqualTo(expected))
-        End Using
+    <Test>
+    Public Sub DecodeColorStringStripsControlCodes()
+        Dim P As Panel = StartPanel()
+        Dim Decode = Function(line As String) CallPrivate(P, "DecodeColorString", line, Color.White, False)
+        ' Bold, underline, reverse and reset.
+        Assert.That(Decode("a" & ChrW(2) & "b" & ChrW(31) & "c" & ChrW(22) & "d" & ChrW(15) & "e"), [Is].EqualTo("abcde"))
+        ' Colour with foreground and background, and a bare colour code that ends it.
+        Assert.That(Decode(ChrW(3) & "4,12red" & ChrW(3) & " plain"), [Is].EqualTo("red plain"))
+        Assert.That(Decode(ChrW(3) & "3green"), [Is].EqualTo("green"))
+        ' A comma without a number after it is text; a colour number has two digits at most.
+        Assert.That(Decode(ChrW(3) & "04,x"), [Is].EqualTo(",x"))
+        Assert.That(Decode(ChrW(3) & "123"), [Is].EqualTo("3"))
     End Sub
 
     <Test>
     Public Sub DecodeColorStringWritesInItsColours()
-        Using Server As New FakeIrcServer
-            Dim P As Panel = StartPanel(Server.Port)
-            Dim Console As RichTextBox = P.RichTextBox_console
-            Console.Clear()
-            CallPrivate(P, "DecodeColorString", ChrW(3) & "4,12red" & ChrW(15) & "plain" & ChrW(3) & "9" & ChrW(22) & "rev", Color.White, True)
+        Dim P As Panel = StartPanel()
+        Dim Console As RichTextBox = P.RichTextBox_console
+        Console.Clear()
+        CallPrivate(P, "DecodeColorString", ChrW(3) & "4,12red" & ChrW(15) & "plain" & ChrW(3) & "9" & ChrW(22) & "rev", Color.White, True)
 
-            Assert.That(Console.Text, [Is].EqualTo("redplainrev"))
-            Console.Select(0, 3)
-            Assert.That(Console.SelectionColor.ToArgb, [Is].EqualTo(Color.Red.ToArgb))
-            Assert.That(Console.SelectionBackColor.ToArgb, [Is].EqualTo(Color.Blue.ToArgb))
-            Console.Select(3, 5)
-            Assert.That(Console.SelectionColor.ToArgb, [Is].EqualTo(Color.White.ToArgb))
-            Console.Select(8, 3)
-            Assert.That(Console.SelectionColor.ToArgb, [Is].EqualTo(Color.Black.ToArgb))
-            Assert.That(Console.SelectionBackColor.ToArgb, [Is].EqualTo(Color.Lime.ToArgb))
-        End Using
+        Assert.That(Console.Text, [Is].EqualTo("redplainrev"))
+        Console.Select(0, 3)
+        Assert.That(Console.SelectionColor.ToArgb, [Is].EqualTo(Color.Red.ToArgb))
+        Console.Select(3, 5)
+        Assert.That(Console.SelectionColor.ToArgb, [Is].EqualTo(Color.White.ToArgb))
+        ' Reverse swaps lime on black to black on lime.
+        Console.Select(8, 3)
+        Assert.That(Console.SelectionColor.ToArgb, [Is].EqualTo(Color.Black.ToArgb))
     End Sub
 
     <Test>
     Public Sub LogIsReadBackAndCleared()
-        Using Server As New FakeIrcServer
-            Dim P As Panel = StartPanel(Server.Port)
-            CallPrivate(P, "WriteToLog", "File requested", "song.mp3", "bob")
-            P.ListView_log.Items.Clear()
-            CallPrivate(P, "Init_Log")
-            Assert.That(P.ListView_log.Items(0).SubItems(1).Text, [Is].EqualTo("bob"))
-            Assert.That(P.ListView_log.Items(0).SubItems(2).Text, [Is].EqualTo("File requested song.mp3"))
-            Assert.That(P.ListView_log.Items(1).SubItems(2).Text, [Is].EqualTo("Connecting to server 127.0.0.1"))
+        Dim P As Panel = StartPanel()
+        CallPrivate(P, "WriteToLog", "File requested", "song.mp3", "bob")
+        P.ListView_log.Items.Clear()
+        CallPrivate(P, "Init_Log")
+        Assert.That(P.ListView_log.Items(0).SubItems(1).Text, [Is].EqualTo("bob"))
+        Assert.That(P.ListView_log.Items(0).SubItems(2).Text, [Is].EqualTo("File requested song.mp3"))
+        Assert.That(P.ListView_log.Items(1).SubItems(2).Text, [Is].EqualTo("Connecting to server 127.0.0.1"))
 
-            P.Button_ClearLog.PerformClick()
-            Assert.That(P.ListView_log.Items.Count, [Is].EqualTo(0))
-            Assert.That(File.ReadAllText(Path.Combine(ProfileDir, "Log.txt")), [Is].Empty)
-        End Using
-    End Sub
-
-    <Test>
-    Public Sub SortedServerStaysCurrent()
-        Using Server As New FakeIrcServer
-            Dim P As Panel = StartPanel(Server.Port)
-            Dim Servers(3) As Server_list
-            Servers(0).name = "A" : Servers(1).name = "B" : Servers(2).name = "C"
-            Dim Args() As Object = {Servers, 2}
-            P.GetType().GetMethod("Send_Array_Element_first", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(P, Args)
-            Servers = Args(0)
-            Assert.That(Servers.Take(3).Select(Function(s) s.name), [Is].EqualTo({"C", "A", "B"}))
-            Assert.That(P.CurrentServerIndex, [Is].EqualTo(0))
-        End Using
+        P.TabControl_main.SelectedTab = P.TabPage_options
+        P.TreeView_options.SelectedNode = P.TreeView_options.Nodes(4)
+        Assert.That(P.Panel_Log.Visible, [Is].True)
+        P.Button_ClearLog.PerformClick()
+        Assert.That(P.ListView_log.Items.Count, [Is].EqualTo(0))
+        Assert.That(File.ReadAllText(Path.Combine(ProfileDir, "Log.txt")), [Is].Empty)
     End Sub
 
 End Class

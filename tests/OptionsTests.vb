@@ -16,6 +16,7 @@ Public Class OptionsTests
     ''' Runs a step at each tick while the program waits in a dialog, until the step returns True.
     ''' </summary>
     Private Sub WhileDialog(ByVal DialogStep As Func(Of Boolean))
+        If Ticker IsNot Nothing Then Ticker.Dispose()
         Ticker = New Timer With {.Interval = 50}
         AddHandler Ticker.Tick, Sub() If DialogStep() Then Ticker.Stop()
         Ticker.Start()
@@ -55,6 +56,8 @@ Public Class OptionsTests
     <Test>
     Public Sub ColoursSavedAndLoadedBack()
         Dim P = StartPanel()
+        P.TabControl_main.SelectedTab = P.TabPage_options
+        P.TreeView_options.SelectedNode = P.TreeView_options.Nodes(1)
         Dim ColorFile As String = Path.Combine(Profile, "colors.txt")
         P.Label_InterfaceColor.BackColor = Color.Navy
         P.Label_FontSample.ForeColor = Color.Red
@@ -71,8 +74,8 @@ Public Class OptionsTests
     End Sub
 
     ''' <summary>
-    ''' Clicks Search for update against a version file naming the given setup; the update dialog's
-    ''' text once the search is done is returned, the dialog left open.
+    ''' Clicks Search for update against a version file naming the given setup; returns the update
+    ''' dialog's text once the search is done. AfterSearch then plays the user until it returns True.
     ''' </summary>
     Private Function ForcedUpdateCheck(ByVal P As Panel, ByVal Setup As String, ByVal AfterSearch As Func(Of Form_Update, Boolean)) As String
         Dim Server As String = Path.Combine(Profile, "update")
@@ -80,6 +83,8 @@ Public Class OptionsTests
         File.WriteAllText(Path.Combine(Server, "uptodate.txt"), Setup)
         File.WriteAllText(Path.Combine(Server, Setup), "setup")
         P.UpdateServerPath = New Uri(Server).AbsoluteUri & "/"
+        P.TabControl_main.SelectedTab = P.TabPage_options
+        P.TreeView_options.SelectedNode = P.TreeView_options.Nodes(0)
         Dim Dialog = Evvibex.My.MyProject.Forms.Form_Update
         Dim Found As String = Nothing
         WhileDialog(Function()
@@ -124,7 +129,7 @@ Public Class OptionsTests
     End Sub
 
     <Test>
-    Public Sub ChoosingResultShowsItsAlbumArt()
+    Public Sub ChoosingResultShowsItsAlbumArtOrNoArt()
         Dim P = StartPanel()
         Dim Art As String = Path.Combine(Profile, "art")
         Directory.CreateDirectory(Art)
@@ -140,6 +145,13 @@ Public Class OptionsTests
         Tab.ListViewResults_Click(Nothing, Nothing)
         Assert.IsTrue(Pump(Function() P.PictureBox_AlbumArt.Image.Width = 7))
         Assert.AreEqual(7, Tab.Results_Array(0).AlbumArt.Width)
+        'a result whose art is not to be found
+        ReDim Preserve Tab.Results_Array(1)
+        Tab.Results_Array(1) = New Search_Results With {.Username = "bot", .Title = "Other Band - Tune.mp3"}
+        Tab.ListViewResults.Items.Add(New ListViewItem(New String() {"2", "bot", "Other Band - Tune.mp3", "", "", ""}))
+        Tab.ListViewResults.Items(1).Selected = True
+        Tab.ListViewResults_Click(Nothing, Nothing)
+        Assert.IsTrue(Pump(Function() P.PictureBox_AlbumArt.Image.Size = Evvibex.My.Resources.no_album_art.Size))
     End Sub
 
 End Class

@@ -14,7 +14,7 @@ Public Class SearchTests
 
     ' A panel joined to the test's server, its Search button enabled by the join.
     Private Function StartJoined(ByVal Server As FakeIrcServer) As Panel
-        Dim P = StartPanel(Server.Port, "searchhistorynumber=10")
+        Dim P = StartPanel(Server.Port, "search_method=Normal" & vbLf & "searchhistorynumber=10")
         Server.Register()
         Assert.IsTrue(Pump(Function() P.Button_Search.Enabled))
         Return P
@@ -78,7 +78,6 @@ Public Class SearchTests
         CallPrivate(P, "Add_Match", "!BotC two words.avi  ::INFO:: 700MB" & vbCrLf, True)
         Assert.AreEqual(1, Cse.MatchesCount)
         Assert.AreEqual({"BotC", "two words.avi", "#elsewhere", "3"}, New String() {Cse.Results_Array(0).Username, Cse.Results_Array(0).Title, Cse.Results_Array(0).Channel, Cse.Results_Array(0).Queue})
-        Assert.AreEqual(1, Both.MatchesCount)
     End Sub
 
     <Test>

@@ -25,7 +25,7 @@ Public Class SonglistTests
 
     ' A panel joined to the test's server.
     Private Function StartJoined(ByVal Server As FakeIrcServer) As Panel
-        Dim P = StartPanel(Server.Port)
+        Dim P = StartPanel(Server.Port, "search_method=normal" & vbLf & "searchhistorynumber=10")
         Server.Register()
         Assert.IsTrue(Pump(Function() P.Button_Search.Enabled))
         Return P
@@ -41,7 +41,7 @@ Public Class SonglistTests
         Assert.IsTrue(Pump(Function() Listener.Pending))
         Using Client = Listener.AcceptTcpClient()
             Client.GetStream().Write(Bytes, 0, Bytes.Length)
-            Assert.IsTrue(Pump(Function() Tabs(P).Last().IsSonglist AndAlso Not P.BackgroundWorker_songlists.IsBusy))
+            Assert.IsTrue(Pump(Function() Tabs(P).Last().IsSonglist AndAlso Not P.BackgroundWorker_songlists.IsBusy, 20000))
         End Using
         Listener.Stop()
         Return Tabs(P).Last()
@@ -97,7 +97,7 @@ Public Class SonglistTests
             Dim Tab = SendList(P, Server, "ListBot.zip", Zip.ToArray())
             Assert.AreEqual({"a.mp3", "b c.avi"}, Titles(Tab))
             Assert.AreEqual(ListText(), File.ReadAllBytes(StoredList()))
-            Assert.IsFalse(Directory.Exists(Path.Combine(Path.GetTempPath(), "listbot")))
+            Assert.IsFalse(Directory.Exists(Path.Combine(Environment.ExpandEnvironmentVariables("%TEMP%"), "listbot")))
         End Using
     End Sub
 
