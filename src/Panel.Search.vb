@@ -95,6 +95,7 @@ Partial Public Class Panel
             PictureBox_AlbumArt.Visible = False
             TabControl_Results.Height = TextBox_filter.Top - 6 - TabControl_Results.Top
         End If
+        ListView_download.BringToFront()
     End Sub
 
     Private Sub Add_Match(ByVal line As String, ByVal IsCSE As Boolean)
@@ -196,26 +197,43 @@ Partial Public Class Panel
     Private Sub Show_Results(ByVal Tab As TabPageSearch)
         'Rows again from Results_Array: filtered, blacklisted left out
         If Tab.MatchesCount = 0 Then Exit Sub
-        Tab.ListViewResults.BeginUpdate()
         Tab.ListViewResults.Items.Clear()
         For i As Integer = 0 To Tab.MatchesCount - 1
             If Tab.Results_Array(i).Filter_Found And Not Tab.Results_Array(i).IsBlacklisted Then
                 Tab.ListViewResults.Items.Add(Result_Row(Tab.Results_Array(i), i))
             End If
         Next
-        Tab.ListViewResults.EndUpdate()
     End Sub
 
     Private Sub Refresh_User_Results(ByVal User As String)
         'A user's results follow the favourites and the blacklist
+        Dim IsFavorite As Boolean = ListBox_Favorites.FindStringExact(User) <> -1
+        Dim IsBlacklisted As Boolean = ListBox_Blacklist.FindStringExact(User) <> -1
         For Each Tab As TabPageSearch In Search_Array
+            Dim ShowAgain As Boolean = False
             For i As Integer = 0 To Tab.MatchesCount - 1
                 If LCase(Tab.Results_Array(i).Username) = LCase(User) Then
-                    Tab.Results_Array(i).IsFavorite = ListBox_Favorites.FindStringExact(User) <> -1
-                    Tab.Results_Array(i).IsBlacklisted = ListBox_Blacklist.FindStringExact(User) <> -1
+                    If Tab.Results_Array(i).IsBlacklisted And Not IsBlacklisted Then ShowAgain = True
+                    Tab.Results_Array(i).IsFavorite = IsFavorite
+                    Tab.Results_Array(i).IsBlacklisted = IsBlacklisted
                 End If
             Next
-            Show_Results(Tab)
+            If ShowAgain Then
+                Show_Results(Tab)
+            ElseIf Tab.MatchesCount > 0 Then
+                'Rows changed in place
+                For i As Integer = Tab.ListViewResults.Items.Count - 1 To 0 Step -1
+                    If LCase(Tab.ListViewResults.Items(i).SubItems(1).Text) = LCase(User) Then
+                        If IsBlacklisted Then
+                            Tab.ListViewResults.Items.RemoveAt(i)
+                        ElseIf IsFavorite Then
+                            Tab.ListViewResults.Items(i).ImageIndex = 0
+                        Else
+                            Tab.ListViewResults.Items(i).ImageIndex = -1
+                        End If
+                    End If
+                Next
+            End If
         Next
     End Sub
 
