@@ -42,13 +42,16 @@ Partial Public Class Panel
 
         Dim i As Integer = TabControl_Results.SelectedIndex
         Dim Page As TabPage = TabControl_Results.SelectedTab
+        'Its neighbour is shown instead
+        If i = TabControl_Results.TabCount - 1 Then
+            TabControl_Results.SelectedIndex = i - 1
+        Else
+            TabControl_Results.SelectedIndex = i + 1
+        End If
         Search_Array(i).Dispose()
         Search_Array.RemoveAt(i)
         TabControl_Results.TabPages.Remove(Page)
         Page.Dispose()
-
-        If i > TabControl_Results.TabCount - 1 Then i = TabControl_Results.TabCount - 1
-        TabControl_Results.SelectedIndex = i
         Draw_X()
     End Sub
 

@@ -120,7 +120,7 @@ Public Class SearchTests
     End Sub
 
     <Test>
-    Public Sub HistoryKeepsTheChosenNumberOfEntries()
+    Public Sub HistoryKeepsTheChosenNumberOfEntriesAndClearEmptiesIt()
         Dim P = StartPanel(extraConfig:="searchhistorynumber=10" & vbLf & "searchhistory=e,d,c,b,a")
         P.ComboBox_searchhistorynumber.SelectedIndex = 3
         Assert.AreEqual({"e", "d", "c"}, P.ComboBox_search.Items.Cast(Of String).ToArray())
@@ -128,6 +128,15 @@ Public Class SearchTests
         P.Button_Search.Enabled = True
         Search(P, "f")
         Assert.AreEqual({"f", "e", "d"}, P.ComboBox_search.Items.Cast(Of String).ToArray())
+
+        ' Clear empties it once the question is answered yes
+        P.TabControl_main.SelectedTab = P.TabPage_options
+        MessageBoxAnswer = DialogResult.No
+        P.Button_clearsearchhistory.PerformClick()
+        Assert.AreEqual(3, P.ComboBox_search.Items.Count)
+        MessageBoxAnswer = DialogResult.Yes
+        P.Button_clearsearchhistory.PerformClick()
+        Assert.AreEqual(0, P.ComboBox_search.Items.Count)
     End Sub
 
     <Test>
