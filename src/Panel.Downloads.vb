@@ -289,14 +289,7 @@ Partial Public Class Panel
     End Sub
 
     Private Sub ToolStripMenuItem_AddToFavorites2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem_AddToFavorites2.Click
-        Dim User As String = DL_Array(ListView_download.SelectedIndices(0)).Username
-        'The menu offers remove for a favourite
-        If ListBox_Favorites.FindStringExact(User) = -1 Then
-            ListBox_Favorites.Items.Add(User)
-        Else
-            ListBox_Favorites.Items.RemoveAt(ListBox_Favorites.FindStringExact(User))
-        End If
-        Refresh_User_Results(User)
+        Toggle_Favorite(DL_Array(ListView_download.SelectedIndices(0)).Username)
     End Sub
 
     Private Sub ToolStripMenuItem_AddToBlacklist2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem_AddToBlacklist2.Click

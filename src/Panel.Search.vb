@@ -101,23 +101,17 @@ Partial Public Class Panel
         ListView_download.BringToFront()
     End Sub
 
-    Private Sub Add_Match(ByVal line As String, ByVal IsCSE As Boolean)
+    ''' <summary>
+    ''' Reads a bot's result line, "!Nick file  ::INFO:: size [quality]", with its file type;
+    ''' Username and Title stay empty when the line is none.
+    ''' </summary>
+    Private Function Read_Match(ByVal Message As String) As Search_Results
         Dim Result As New Search_Results
-        Dim Message As String
-
-        'A bot's answer: "!Nick file  ::INFO:: size"
-        If IsCSE Then
-            Message = Trim(Replace(Replace(line, vbCr, ""), vbLf, ""))
-            Message = Mid(Message, InStr(Message, "!"))
-        Else
-            Message = DecodeColorString(Mid(line, InStr(line, " :") + 2), Color.White)
-        End If
-        If Strings.Left(Message, 1) <> "!" Or InStr(Message, " ") = 0 Then Exit Sub
+        Result.Username = "" : Result.Title = "" : Result.Size = "" : Result.Quality = "" : Result.Queue = ""
+        If Strings.Left(Message, 1) <> "!" Or InStr(Message, " ") = 0 Then Return Result
 
         Result.Username = Mid(Message, 2, InStr(Message, " ") - 2)
         Message = Mid(Message, InStr(Message, " ") + 1)
-        Result.Size = ""
-        Result.Quality = ""
         If InStr(Message, "::INFO::") <> 0 Then
             Result.Title = Trim(Strings.Left(Message, InStr(Message, "::INFO::") - 1))
             Dim Info() As String = Split(Trim(Mid(Message, InStr(Message, "::INFO::") + 8)), " ", 2)
@@ -126,13 +120,6 @@ Partial Public Class Panel
         Else
             Result.Title = Trim(Message)
         End If
-        If IsCSE Then Result.Queue = CSEQueueInfo & "" Else Result.Queue = ""
-        If Result.Username = "" Or Result.Title = "" Then Exit Sub
-
-        'Blacklisted users are left out
-        If ListBox_Blacklist.FindStringExact(Result.Username) <> -1 Then Exit Sub
-        Result.IsFavorite = ListBox_Favorites.FindStringExact(Result.Username) <> -1
-        Result.Requested = find_song_match(Result.Title, Result.Username) <> -1
 
         Dim Extension As String = LCase(Strings.Right(Result.Title, 4))
         If FileType_Music.Contains(Extension) Then
@@ -144,6 +131,28 @@ Partial Public Class Panel
         ElseIf FileType_Documents.Contains(Extension) Then
             Result.FileType = 4
         End If
+        Return Result
+    End Function
+
+    Private Sub Add_Match(ByVal line As String, ByVal IsCSE As Boolean)
+        Dim Result As Search_Results
+        Dim Message As String
+
+        'A bot's answer: "!Nick file  ::INFO:: size"
+        If IsCSE Then
+            Message = Trim(Replace(Replace(line, vbCr, ""), vbLf, ""))
+            Message = Mid(Message, InStr(Message, "!"))
+        Else
+            Message = DecodeColorString(Mid(line, InStr(line, " :") + 2), Color.White)
+        End If
+        Result = Read_Match(Message)
+        If IsCSE Then Result.Queue = CSEQueueInfo & ""
+        If Result.Username = "" Or Result.Title = "" Then Exit Sub
+
+        'Blacklisted users are left out
+        If ListBox_Blacklist.FindStringExact(Result.Username) <> -1 Then Exit Sub
+        Result.IsFavorite = ListBox_Favorites.FindStringExact(Result.Username) <> -1
+        Result.Requested = find_song_match(Result.Title, Result.Username) <> -1
 
         'Every tab whose search this answers
         For Each Tab As TabPageSearch In Search_Array
@@ -408,7 +417,10 @@ Partial Public Class Panel
     End Sub
 
     Private Sub ToolStripMenuItem_AddToFavorites_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem_AddToFavorites.Click
-        Dim User As String = Search_Array(TabControl_Results.SelectedIndex).ListViewResults.SelectedItems(0).SubItems(1).Text
+        Toggle_Favorite(Search_Array(TabControl_Results.SelectedIndex).ListViewResults.SelectedItems(0).SubItems(1).Text)
+    End Sub
+
+    Private Sub Toggle_Favorite(ByVal User As String)
         'The menu offers remove for a favourite
         If ListBox_Favorites.FindStringExact(User) = -1 Then
             ListBox_Favorites.Items.Add(User)

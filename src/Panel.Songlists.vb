@@ -119,34 +119,11 @@ Partial Public Class Panel
         Dim Results As New List(Of Search_Results)
         For Each SL_line As String In IO.File.ReadAllLines(SongListFile, System.Text.Encoding.Default)
             'One file a line, as a bot answers a search: "!Nick file  ::INFO:: size"
-            If Strings.Left(SL_line, 1) = "!" And InStr(SL_line, " ") <> 0 Then
-                Dim Result As New Search_Results
-                Result.Username = Mid(SL_line, 2, InStr(SL_line, " ") - 2)
-                Dim Message As String = Mid(SL_line, InStr(SL_line, " ") + 1)
-                Result.Title = Message
-                Result.Size = ""
-                Result.Quality = ""
-                Result.Queue = ""
-                If InStr(Message, "::INFO::") <> 0 Then
-                    Result.Title = Strings.Left(Message, InStr(Message, "::INFO::") - 1)
-                    Dim Info() As String = Split(Trim(Mid(Message, InStr(Message, "::INFO::") + 8)), " ", 2)
-                    Result.Size = Info(0)
-                    If Info.Length > 1 Then Result.Quality = Trim(Info(1))
-                End If
-                Result.Title = Trim(Result.Title)
+            Dim Result As Search_Results = Read_Match(SL_line)
+            If Result.Title <> "" Then
                 Result.Channel = SongListUserChannel
                 Result.Filter_Found = True
-                Dim Extension As String = LCase(Strings.Right(Result.Title, 4))
-                If FileType_Music.Contains(Extension) Then
-                    Result.FileType = 1
-                ElseIf FileType_Video.Contains(Extension) Then
-                    Result.FileType = 2
-                ElseIf FileType_Image.Contains(Extension) Then
-                    Result.FileType = 3
-                ElseIf FileType_Documents.Contains(Extension) Then
-                    Result.FileType = 4
-                End If
-                If Result.Title <> "" Then Results.Add(Result)
+                Results.Add(Result)
             End If
         Next
         e.Result = Results.ToArray
