@@ -248,6 +248,65 @@ Partial Public Class Panel
         Edit_File(Dir_Roaming & "\Evvibex\Channels.txt", Sub() Init_ChannelList(False))
     End Sub
 
+    Private Sub Button_moveup_servers_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_moveup_servers.Click
+        Move_Server(-1)
+    End Sub
+
+    Private Sub Button_movedown_servers_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_movedown_servers.Click
+        Move_Server(1)
+    End Sub
+
+    ' Swaps the chosen server with the one above (-1) or below (1); the current server keeps its
+    ' index with it, and the list is saved.
+    Private Sub Move_Server(ByVal Offset As Integer)
+        If ListView_servers.SelectedIndices.Count = 0 Then Exit Sub
+        Dim i As Integer = ListView_servers.SelectedIndices(0)
+        If i + Offset < 0 Or i + Offset > UBound(Server_Array) - 1 Then Exit Sub
+        Dim Temp As Server_list = Server_Array(i)
+        Server_Array(i) = Server_Array(i + Offset)
+        Server_Array(i + Offset) = Temp
+        If CurrentServerIndex = i Then
+            CurrentServerIndex = i + Offset
+        ElseIf CurrentServerIndex = i + Offset Then
+            CurrentServerIndex = i
+        End If
+        Init_ServerList(True)
+        ListView_servers.SelectedItems.Clear()
+        ListView_servers.Items(i + Offset).Selected = True
+    End Sub
+
+    Private Sub Button_moveup_channels_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_moveup_channels.Click
+        Move_Channel(-1)
+    End Sub
+
+    Private Sub Button_movedown_channels_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_movedown_channels.Click
+        Move_Channel(1)
+    End Sub
+
+    ' The same for the chosen channel; Init_ChannelList finds the current channel again by name.
+    Private Sub Move_Channel(ByVal Offset As Integer)
+        If ListView_channels.SelectedIndices.Count = 0 Then Exit Sub
+        Dim i As Integer = ListView_channels.SelectedIndices(0)
+        If i + Offset < 0 Or i + Offset > UBound(Channel_Array) - 1 Then Exit Sub
+        Dim Temp As Channel_list = Channel_Array(i)
+        Channel_Array(i) = Channel_Array(i + Offset)
+        Channel_Array(i + Offset) = Temp
+        Init_ChannelList(True)
+        Save_Channel_list()
+        ListView_channels.Items(i + Offset).Selected = True
+    End Sub
+
+    Private Sub ToolStripDropDownButton_Channel_DropDownItemClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolStripItemClickedEventArgs) Handles ToolStripDropDownButton_Channel.DropDownItemClicked
+        ' Searches go to the chosen channel; the 366 reply to the join shows it.
+        CurrentChannelIndex = ToolStripDropDownButton_Channel.DropDownItems.IndexOf(e.ClickedItem)
+        CurrentChannel = Channel_Array(CurrentChannelIndex).Name
+        If Channel_Joined_Array.Contains(LCase(CurrentChannel)) Then
+            ToolStripDropDownButton_Channel.Text = CurrentChannel
+        Else
+            irc_sendcommand("join " & CurrentChannel)
+        End If
+    End Sub
+
     ' Runs the text editor on File; ReadBack runs on the form's thread once the editor is closed.
     Private Sub Edit_File(ByVal File As String, ByVal ReadBack As EventHandler)
         Dim Editor As Process = Process.Start("notepad.exe", Chr(34) & File & Chr(34))
@@ -259,14 +318,45 @@ Partial Public Class Panel
     Private Sub Button_sendconsolecommand_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_sendconsolecommand.Click
         If Console_typetext.Text <> "" Then
             Console_History.Add(Console_typetext.Text)
+            Current_Console_History_index = Console_History.Count
             irc_sendcommand(Console_typetext.Text)
             Console_typetext.Text = ""
         End If
     End Sub
 
+    Private Sub Console_typetext_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Console_typetext.KeyDown
+        ' Up and Down walk through the commands sent before.
+        If e.KeyCode = Keys.Up And Current_Console_History_index > 0 Then
+            Current_Console_History_index -= 1
+        ElseIf e.KeyCode = Keys.Down And Current_Console_History_index < Console_History.Count Then
+            Current_Console_History_index += 1
+        Else
+            Exit Sub
+        End If
+        If Current_Console_History_index < Console_History.Count Then
+            Console_typetext.Text = Console_History(Current_Console_History_index)
+        Else
+            Console_typetext.Text = ""
+        End If
+        e.Handled = True
+    End Sub
+
     Private Sub Button_ClearLog_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_ClearLog.Click
         ListView_log.Items.Clear()
         IO.File.WriteAllText(Dir_Roaming & "\Evvibex\Log.txt", "")
+    End Sub
+
+    Private Sub Button_FindLog_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_FindLog.Click
+        ' Selects the next entry below the chosen one that holds the text.
+        Dim Start As Integer = 0
+        If ListView_log.SelectedIndices.Count > 0 Then Start = ListView_log.SelectedIndices(0) + 1
+        For i As Integer = Start To ListView_log.Items.Count - 1
+            If InStr(LCase(ListView_log.Items(i).SubItems(1).Text & " " & ListView_log.Items(i).SubItems(2).Text), LCase(TextBox_FindLog.Text)) <> 0 Then
+                ListView_log.Items(i).Selected = True
+                ListView_log.Items(i).EnsureVisible()
+                Exit Sub
+            End If
+        Next
     End Sub
 
     Private Sub TabControl_main_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TabControl_main.SelectedIndexChanged

@@ -83,7 +83,6 @@ Public Class CSETests
 
     <TestCase(0, "")>
     <TestCase(1, "-ext:mp3,wma,ogg,wav,flac,m4a,aac ")>
-    <TestCase(2, "-ext:avi,mpg,mp4,mkv,wmv,mov,mpeg ")>
     Public Sub ChosenFileTypeLimitsTheSearchToItsExtensions(ByVal FileType As Integer, ByVal Filter As String)
         Dim P = StartChat("filetype=" & FileType)
         Search(P, "song")

@@ -24,6 +24,43 @@ Public Class ConnectionTests
     End Sub
 
     <Test>
+    Public Sub ServerMovesWithItsIndexAndAChosenChannelIsJoined()
+        Using Server As New FakeIrcServer
+            Dim P As Panel = StartPanel(Server.Port, "search_method=Normal")
+            Server.Register()
+            File.WriteAllText(Path.Combine(ProfileDir, "Servers.txt"), "127.0.0.1:" & Server.Port & vbLf & "localhost:1" & vbLf)
+            File.WriteAllText(Path.Combine(ProfileDir, "Channels.txt"), "#evvibex" & vbLf & "#evvibex2" & vbLf)
+            CallPrivate(P, "Init_ServerList", False)
+            CallPrivate(P, "Init_ChannelList", False)
+            P.TabControl_main.SelectedTab = P.TabPage_options
+            P.TreeView_options.SelectedNode = P.TreeView_options.Nodes(2)
+            P.ListView_servers.Items(P.CurrentServerIndex).Selected = True
+            Dim Moved As Integer = 1 - P.CurrentServerIndex
+            If Moved = 1 Then P.Button_movedown_servers.PerformClick() Else P.Button_moveup_servers.PerformClick()
+            Assert.That(P.CurrentServerIndex, [Is].EqualTo(Moved))
+            Assert.That(File.ReadAllLines(Path.Combine(ProfileDir, "Servers.txt"))(Moved), [Is].EqualTo("127.0.0.1:" & Server.Port))
+
+            P.ToolStripDropDownButton_Channel.DropDownItems(1).PerformClick()
+            Assert.That(Server.WaitFor("join #evvibex2"), [Is].Not.Null)
+        End Using
+    End Sub
+
+    <Test>
+    Public Sub ConsoleCommandReachesTheServerAndComesBackWithUp()
+        Using Server As New FakeIrcServer
+            Dim P As Panel = StartPanel(Server.Port, "search_method=Normal")
+            Server.Register()
+            P.TabControl_main.SelectedTab = P.TabPage_console
+            P.Console_typetext.Text = "VERSION"
+            P.Button_sendconsolecommand.PerformClick()
+            Assert.That(Server.WaitFor("VERSION"), [Is].EqualTo("VERSION"))
+            Assert.That(P.Console_typetext.Text, [Is].Empty)
+            CallPrivate(P, "Console_typetext_KeyDown", P.Console_typetext, New KeyEventArgs(Keys.Up))
+            Assert.That(P.Console_typetext.Text, [Is].EqualTo("VERSION"))
+        End Using
+    End Sub
+
+    <Test>
     Public Sub ConnectToNextServerSwitchesServers()
         Using First As New FakeIrcServer, Second As New FakeIrcServer
             Dim P As Panel = StartPanel(First.Port, "search_method=Normal")
@@ -86,6 +123,9 @@ Public Class ConnectionTests
         P.TabControl_main.SelectedTab = P.TabPage_options
         P.TreeView_options.SelectedNode = P.TreeView_options.Nodes(4)
         Assert.That(P.Panel_Log.Visible, [Is].True)
+        P.TextBox_FindLog.Text = "connecting"
+        P.Button_FindLog.PerformClick()
+        Assert.That(P.ListView_log.SelectedIndices(0), [Is].EqualTo(1))
         P.Button_ClearLog.PerformClick()
         Assert.That(P.ListView_log.Items.Count, [Is].EqualTo(0))
         Assert.That(File.ReadAllText(Path.Combine(ProfileDir, "Log.txt")), [Is].Empty)

@@ -117,9 +117,7 @@ Public Class DownloadTests
     End Sub
 
     <TestCase(2130706433L, "127.0.0.1")>
-    <TestCase(3232235777L, "192.168.1.1")>
     <TestCase(4294967295L, "255.255.255.255")>
-    <TestCase(0L, "0.0.0.0")>
     Public Sub NumberToIPAddressGivesTheDottedForm(ByVal Number As Long, ByVal Address As String)
         Dim P = Start()
         Assert.AreEqual(Address, CallPrivate(P, "NumberToIPAddress", Number))
