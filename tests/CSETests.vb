@@ -28,7 +28,7 @@ Public Class CSETests
 
     ' Registers a panel set to CSE and answers its whois of the service: csev2 is in #cse.
     Private Function StartCse(Optional ByVal extraConfig As String = "") As Panel
-        Dim P = StartPanel(Server.Port, "search_method=CSE" & vbLf & "searchhistorynumber=10" & vbLf & extraConfig)
+        Dim P = StartPanel(Server.Port, "search_method=CSE" & vbLf & extraConfig)
         Server.WaitFor("USER ")
         Server.Send(":irc.test 001 " & Server.Nick & " :Welcome")
         Assert.IsNotNull(Server.WaitFor("whois csev2"))

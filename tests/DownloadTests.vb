@@ -15,21 +15,9 @@ Public Class DownloadTests
         ClosePanel()
     End Sub
 
-    Private Function Tabs(ByVal P As Panel) As List(Of TabPageSearch)
-        Return GetPrivate(P, "Search_Array")
-    End Function
-
     ' A panel searching in its channel (not through CSE).
     Private Function Start(Optional ByVal Port As Integer = 1) As Panel
-        Return StartPanel(Port, "search_method=normal" & vbLf & "searchhistorynumber=10")
-    End Function
-
-    ' A panel joined to the test's server.
-    Private Function StartJoined(ByVal Server As FakeIrcServer) As Panel
-        Dim P = Start(Server.Port)
-        Server.Register()
-        Assert.IsTrue(Pump(Function() P.Button_Search.Enabled))
-        Return P
+        Return StartPanel(Port, "search_method=normal")
     End Function
 
     ' A tab of the bot's answers for these files, as a search fills it.

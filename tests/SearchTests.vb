@@ -8,18 +8,6 @@ Public Class SearchTests
         ClosePanel()
     End Sub
 
-    Private Function Tabs(ByVal P As Panel) As List(Of TabPageSearch)
-        Return GetPrivate(P, "Search_Array")
-    End Function
-
-    ' A panel joined to the test's server, its Search button enabled by the join.
-    Private Function StartJoined(ByVal Server As FakeIrcServer) As Panel
-        Dim P = StartPanel(Server.Port, "search_method=Normal" & vbLf & "searchhistorynumber=10")
-        Server.Register()
-        Assert.IsTrue(Pump(Function() P.Button_Search.Enabled))
-        Return P
-    End Function
-
     Private Sub Search(ByVal P As Panel, ByVal Keywords As String)
         P.ComboBox_search.Text = Keywords
         P.Button_Search.PerformClick()
@@ -121,7 +109,7 @@ Public Class SearchTests
 
     <Test>
     Public Sub HistoryKeepsTheChosenNumberOfEntriesAndClearEmptiesIt()
-        Dim P = StartPanel(extraConfig:="searchhistorynumber=10" & vbLf & "searchhistory=e,d,c,b,a")
+        Dim P = StartPanel(extraConfig:="searchhistory=e,d,c,b,a")
         P.ComboBox_searchhistorynumber.SelectedIndex = 3
         Assert.AreEqual({"e", "d", "c"}, P.ComboBox_search.Items.Cast(Of String).ToArray())
 

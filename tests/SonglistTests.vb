@@ -11,24 +11,12 @@ Public Class SonglistTests
         ClosePanel()
     End Sub
 
-    Private Function Tabs(ByVal P As Panel) As List(Of TabPageSearch)
-        Return GetPrivate(P, "Search_Array")
-    End Function
-
     Private Function StoredList() As String
         Return Path.Combine(ProfileDir, "Songlists", "listbot-.txt")
     End Function
 
     Private Function Titles(ByVal Tab As TabPageSearch) As String()
         Return Tab.ListViewResults.Items.Cast(Of ListViewItem).Select(Function(r) r.SubItems(2).Text).ToArray()
-    End Function
-
-    ' A panel joined to the test's server.
-    Private Function StartJoined(ByVal Server As FakeIrcServer) As Panel
-        Dim P = StartPanel(Server.Port, "search_method=normal" & vbLf & "searchhistorynumber=10")
-        Server.Register()
-        Assert.IsTrue(Pump(Function() P.Button_Search.Enabled))
-        Return P
     End Function
 
     ' Plays ListBot: answers the program's "@ListBot" with a DCC SEND of the list, sends its bytes,

@@ -49,7 +49,7 @@ Public Module TestSupport
             Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", Profile)
             If Not fresh Then
                 Directory.CreateDirectory(ProfileDir)
-                File.WriteAllText(Path.Combine(ProfileDir, "Config.txt"), "version=8.2.9" & vbLf & "language=English" & vbLf & "downloaddir=" & DownloadDir & vbLf & "quitconfirmation=False" & vbLf & "autoupdate=False" & vbLf & "playsounds=False" & vbLf & "nickname=tester42" & vbLf & extraConfig & vbLf)
+                File.WriteAllText(Path.Combine(ProfileDir, "Config.txt"), "version=8.2.9" & vbLf & "language=English" & vbLf & "downloaddir=" & DownloadDir & vbLf & "quitconfirmation=False" & vbLf & "autoupdate=False" & vbLf & "playsounds=False" & vbLf & "nickname=tester42" & vbLf & "searchhistorynumber=10" & vbLf & extraConfig & vbLf)
                 File.WriteAllText(Path.Combine(ProfileDir, "Servers.txt"), "127.0.0.1:" & serverPort & vbLf)
                 File.WriteAllText(Path.Combine(ProfileDir, "Channels.txt"), "#evvibex" & vbLf)
             End If
@@ -58,6 +58,20 @@ Public Module TestSupport
         Current.Show()
         Pump(Function() Current.Visible, 5000)
         Return Current
+    End Function
+
+    ' A panel searching in its channel (not through CSE), joined to the test's server: its Search
+    ' button enabled by the join.
+    Public Function StartJoined(ByVal Server As FakeIrcServer) As Panel
+        Dim P = StartPanel(Server.Port, "search_method=normal")
+        Server.Register()
+        Assert.IsTrue(Pump(Function() P.Button_Search.Enabled))
+        Return P
+    End Function
+
+    ' The result tabs, as Panel keeps them.
+    Public Function Tabs(ByVal P As Panel) As List(Of TabPageSearch)
+        Return GetPrivate(P, "Search_Array")
     End Function
 
     ''' <summary>
