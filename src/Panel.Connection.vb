@@ -205,15 +205,7 @@ Partial Public Class Panel
     End Sub
 
     Private Sub ListView_servers_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListView_servers.SelectedIndexChanged
-        If ListView_servers.SelectedIndices.Count > 0 Then
-            Button_Connect.Enabled = True
-            Button_Connect.BackgroundImage = My.Resources.button
-            Button_Connect.BackColor = Color.LightBlue
-        Else
-            Button_Connect.Enabled = False
-            Button_Connect.BackgroundImage = My.Resources.button_grayed
-            Button_Connect.BackColor = Color.LightGray
-        End If
+        Set_Button_Status(Button_Connect, ListView_servers.SelectedIndices.Count > 0)
     End Sub
 
     Private Sub ToolStripStatusLabel_servername_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ToolStripStatusLabel_servername.MouseUp

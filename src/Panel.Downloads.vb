@@ -8,51 +8,14 @@ Partial Public Class Panel
         Dim Row As ListViewItem = Tab.ListViewResults.SelectedItems(0)
         'Column 0 holds the result's number in Results_Array (plus one)
         Dim r As Integer = CInt(Row.Text) - 1
-        Dim i As Integer
-
-        'increase downloads array
-        If DL_Array Is Nothing Then
-            ReDim DL_Array(0)
-        Else
-            ReDim Preserve DL_Array(DL_Array.Length)
-        End If
-        i = DL_Array.Length - 1
-        DL_Array(i) = New Download_File
-        DL_Array(i).Channel = Tab.Results_Array(r).Channel
-        DL_Array(i).Username = Tab.Results_Array(r).Username
-        DL_Array(i).Filename = Tab.Results_Array(r).Title
+        Dim i As Integer = Add_Download_Entry(Tab.Results_Array(r).Username, Tab.Results_Array(r).Title, Tab.Results_Array(r).Channel)
         DL_Array(i).Filetype = Tab.Results_Array(r).FileType
-        DL_Array(i).IsSonglist = False
-        DL_Array(i).Status = ""
-        DL_Array(i).Requested = False
         DL_Array(i).AlbumArt = Tab.Results_Array(r).AlbumArt
 
         'The allowance the bot announced holds for every file of that user
         For ii As Integer = 0 To i - 1
             If LCase(DL_Array(ii).Username) = LCase(DL_Array(i).Username) Then DL_Array(i).Allowed = DL_Array(ii).Allowed
         Next
-
-        'The row as Init_Downloads lays it out
-        ListView_download.Items.Add(DL_Array(i).Username)
-        ListView_download.Items(i).SubItems.Add("     " & DL_Array(i).Filename)
-        ListView_AddProgressBar(ListView_download, i, 3, 0D)
-        ListView_download.Items(i).SubItems.Add("")
-        ListView_download.Items(i).SubItems.Add("")
-        ListView_download.Items(i).SubItems.Add(DL_Array(i).Status)
-        For Each file_extension As String In FileType_Music
-            If Strings.Right(LCase(DL_Array(i).Filename), 4) = file_extension Then
-                DL_Array(i).PlayButton = New PlayButton
-                DL_Array(i).PlayButton.SetBounds(ListView_download.Columns(0).Width, _
-                                                 ListView_download.Items(i).Bounds.Top + ((ListView_download.Items(i).Bounds.Height - 17) / 2), _
-                                                 17, 17)
-                Exit For
-            End If
-        Next
-        If i Mod 2 = 0 Then
-            ListView_download.Items(i).BackColor = Color.FromArgb(20, 20, 20)
-        Else
-            ListView_download.Items(i).BackColor = Color.Black
-        End If
 
         'Mark the result as requested in its tab
         Tab.Results_Array(r).Requested = True
@@ -76,6 +39,51 @@ Partial Public Class Panel
             irc_sendcommand("join " & DL_Array(i).Channel)
         End If
     End Sub
+
+    ''' <summary>
+    ''' Adds an entry to DL_Array for the user's file, and its row as Init_Downloads lays it out;
+    ''' returns its index.
+    ''' </summary>
+    Private Function Add_Download_Entry(ByVal User As String, ByVal Filename As String, ByVal Channel As String) As Integer
+        'increase downloads array
+        If DL_Array Is Nothing Then
+            ReDim DL_Array(0)
+        Else
+            ReDim Preserve DL_Array(DL_Array.Length)
+        End If
+        Dim i As Integer = DL_Array.Length - 1
+        DL_Array(i) = New Download_File
+        DL_Array(i).Channel = Channel
+        DL_Array(i).Username = User
+        DL_Array(i).Filename = Filename
+        DL_Array(i).IsSonglist = False
+        DL_Array(i).Status = ""
+        DL_Array(i).Requested = False
+
+        'The row as Init_Downloads lays it out
+        ListView_download.Items.Add(DL_Array(i).Username)
+        ListView_download.Items(i).SubItems.Add("     " & DL_Array(i).Filename)
+        ListView_AddProgressBar(ListView_download, i, 3, 0D)
+        ListView_download.Items(i).SubItems.Add("")
+        ListView_download.Items(i).SubItems.Add("")
+        ListView_download.Items(i).SubItems.Add(DL_Array(i).Status)
+        For Each file_extension As String In FileType_Music
+            If Strings.Right(LCase(DL_Array(i).Filename), 4) = file_extension Then
+                DL_Array(i).PlayButton = New PlayButton
+                DL_Array(i).PlayButton.SetBounds(ListView_download.Columns(0).Width, _
+                                                 ListView_download.Items(i).Bounds.Top + ((ListView_download.Items(i).Bounds.Height - 17) / 2), _
+                                                 17, 17)
+                Exit For
+            End If
+        Next
+        If i Mod 2 = 0 Then
+            ListView_download.Items(i).BackColor = Color.FromArgb(20, 20, 20)
+        Else
+            ListView_download.Items(i).BackColor = Color.Black
+        End If
+
+        Return i
+    End Function
 
     Private Function find_song_match(ByVal File As String, ByVal User As String) As Integer
         If DL_Array Is Nothing Then Return -1
@@ -206,11 +214,7 @@ Partial Public Class Panel
         Next
         ListView_PlaceControls(ListView_download)
 
-        If ListView_download.SelectedItems.Count = 0 Then
-            Button_download_remove.Enabled = False
-            Button_download_remove.BackgroundImage = My.Resources.button_grayed
-            Button_download_remove.BackColor = Color.LightGray
-        End If
+        If ListView_download.SelectedItems.Count = 0 Then Set_Button_Status(Button_download_remove, False)
     End Sub
 
     Private Sub ListView_AddProgressBar(ByVal List As ListView, ByVal Row As Integer, ByVal Column As Integer, ByVal Value As Decimal)
@@ -249,9 +253,7 @@ Partial Public Class Panel
 
     Private Sub ListView_download_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListView_download.Click
         If ListView_download.SelectedItems.Count > 0 Then
-            Button_download_remove.Enabled = True
-            Button_download_remove.BackgroundImage = My.Resources.button
-            Button_download_remove.BackColor = Color.LightBlue
+            Set_Button_Status(Button_download_remove, True)
             If CheckBox_AlbumArt.Checked = True And Not DL_Array(ListView_download.SelectedIndices(0)).AlbumArt Is Nothing Then PictureBox_AlbumArt.Image = DL_Array(ListView_download.SelectedIndices(0)).AlbumArt
         End If
     End Sub
@@ -293,9 +295,7 @@ Partial Public Class Panel
     End Sub
 
     Private Sub ToolStripMenuItem_AddToBlacklist2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem_AddToBlacklist2.Click
-        Dim User As String = DL_Array(ListView_download.SelectedIndices(0)).Username
-        If ListBox_Blacklist.FindStringExact(User) = -1 Then ListBox_Blacklist.Items.Add(User)
-        Refresh_User_Results(User)
+        Add_To_Blacklist(DL_Array(ListView_download.SelectedIndices(0)).Username)
     End Sub
 
     Private Sub ToolStripMenuItem_Play_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem_Play.Click

@@ -99,21 +99,16 @@ Partial Public Class Panel
         If CheckBox_AlbumArt.Checked Then
             Dim Search As TabPageSearch = Search_Array(TabControl_Results.SelectedIndex)
             If Search.ListViewResults.SelectedItems.Count > 0 Then
-                Dim Row As ListViewItem = Search.ListViewResults.SelectedItems(0)
-                'the result of the chosen row
-                For r As Integer = 0 To UBound(Search.Results_Array)
-                    If Search.Results_Array(r).Username = Row.SubItems(1).Text And Search.Results_Array(r).Title = Row.SubItems(2).Text Then
-                        If Search.Results_Array(r).AlbumArt Is Nothing Then
-                            'artist and title: the file name without its extension
-                            AlbumArt_string = Search.Results_Array(r).Title
-                            If InStrRev(AlbumArt_string, ".") > 0 Then AlbumArt_string = Strings.Left(AlbumArt_string, InStrRev(AlbumArt_string, ".") - 1)
-                            BackgroundWorker_AlbumArt.RunWorkerAsync(New Object() {Search, r})
-                        Else
-                            PictureBox_AlbumArt.Image = Search.Results_Array(r).AlbumArt
-                        End If
-                        Exit For
-                    End If
-                Next
+                'Column 0 holds the result's number in Results_Array (plus one)
+                Dim r As Integer = CInt(Search.ListViewResults.SelectedItems(0).Text) - 1
+                If Search.Results_Array(r).AlbumArt Is Nothing Then
+                    'artist and title: the file name without its extension
+                    AlbumArt_string = Search.Results_Array(r).Title
+                    If InStrRev(AlbumArt_string, ".") > 0 Then AlbumArt_string = Strings.Left(AlbumArt_string, InStrRev(AlbumArt_string, ".") - 1)
+                    BackgroundWorker_AlbumArt.RunWorkerAsync(New Object() {Search, r})
+                Else
+                    PictureBox_AlbumArt.Image = Search.Results_Array(r).AlbumArt
+                End If
             End If
         End If
     End Sub

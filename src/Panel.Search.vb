@@ -265,15 +265,7 @@ Partial Public Class Panel
             End If
 
             'Download only with a result chosen in this tab
-            If Search_Array(i).MatchesCount > 0 And Search_Array(i).ListViewResults.SelectedItems.Count > 0 Then
-                Button_download.Enabled = True
-                Button_download.BackgroundImage = My.Resources.button
-                Button_download.BackColor = Color.LightBlue
-            Else
-                Button_download.Enabled = False
-                Button_download.BackgroundImage = My.Resources.button_grayed
-                Button_download.BackColor = Color.LightGray
-            End If
+            Set_Button_Status(Button_download, Search_Array(i).MatchesCount > 0 And Search_Array(i).ListViewResults.SelectedItems.Count > 0)
         End If
         'Headers move with the selection
         Timer_DrawX.Start()
@@ -431,7 +423,10 @@ Partial Public Class Panel
     End Sub
 
     Private Sub ToolStripMenuItem_AddToBlacklist_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem_AddToBlacklist.Click
-        Dim User As String = Search_Array(TabControl_Results.SelectedIndex).ListViewResults.SelectedItems(0).SubItems(1).Text
+        Add_To_Blacklist(Search_Array(TabControl_Results.SelectedIndex).ListViewResults.SelectedItems(0).SubItems(1).Text)
+    End Sub
+
+    Private Sub Add_To_Blacklist(ByVal User As String)
         If ListBox_Blacklist.FindStringExact(User) = -1 Then ListBox_Blacklist.Items.Add(User)
         Refresh_User_Results(User)
     End Sub

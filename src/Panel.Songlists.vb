@@ -63,32 +63,8 @@ Partial Public Class Panel
     ''' that is joined; else a whois finds his channel and the 319 branch of Timer_idle_Tick asks.
     ''' </summary>
     Private Sub Request_SongList(ByVal User As String, ByVal Channel As String)
-        If DL_Array Is Nothing Then
-            ReDim DL_Array(0)
-        Else
-            ReDim Preserve DL_Array(DL_Array.Length)
-        End If
-        Dim i As Integer = DL_Array.Length - 1
-        DL_Array(i) = New Download_File
-        DL_Array(i).Channel = ""
-        DL_Array(i).Username = User
-        DL_Array(i).Filename = CurrentLanguage.SongList
+        Dim i As Integer = Add_Download_Entry(User, CurrentLanguage.SongList, "")
         DL_Array(i).IsSonglist = True
-        DL_Array(i).Status = ""
-        DL_Array(i).Requested = False
-
-        'A row laid out as Init_Downloads lays it out
-        ListView_download.Items.Add(User)
-        ListView_download.Items(i).SubItems.Add("     " & DL_Array(i).Filename)
-        ListView_AddProgressBar(ListView_download, i, 3, 0D)
-        ListView_download.Items(i).SubItems.Add("") 'samplerate
-        ListView_download.Items(i).SubItems.Add("") 'bitrate
-        ListView_download.Items(i).SubItems.Add(DL_Array(i).Status)
-        If i Mod 2 = 0 Then
-            ListView_download.Items(i).BackColor = Color.FromArgb(20, 20, 20)
-        Else
-            ListView_download.Items(i).BackColor = Color.Black
-        End If
 
         If Channel_Joined_Array.Contains(LCase(Channel)) Then
             DL_Array(i).Channel = Channel
