@@ -1,15 +1,14 @@
 Public Class Form_Update
     ''' <summary>
     ''' The button does what its text says: search again, download the new version, install it
-    ''' (Panel_FormClosed runs the installer once Panel is closed) or close.
+    ''' (OK: CheckForUpdate then closes Panel, whose Panel_FormClosed runs the installer) or close.
     ''' </summary>
     Private Sub Button_Update_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_Update.Click
         Select Case Button_Update.Text
             Case Panel.CurrentLanguage.Button_Update_Install
                 Panel.UpdatePending = True
                 Panel.ForceUpdate = True
-                Me.Close()
-                Panel.Close()
+                Me.DialogResult = Windows.Forms.DialogResult.OK
             Case Panel.CurrentLanguage.Button_Update_Close
                 Me.Close()
             Case Else

@@ -181,9 +181,10 @@ Partial Public Class Panel
         str = reader.ReadLine
         While (str IsNot Nothing)
 
-            ' The whole line is lowercased, so values such as paths, the nickname and search
-            ' history come back in lowercase.
-            str = LCase(str.Trim())
+            ' The whole line is lowercased, so values such as the nickname and search history come
+            ' back in lowercase; the two paths are read from the line as saved.
+            Dim Line As String = str.Trim()
+            str = LCase(Line)
             If str.Length > 0 And InStr(str, "=") <> 0 Then
 
                 ' The value is everything after the first "=", so it may itself contain "=":
@@ -221,7 +222,7 @@ Partial Public Class Panel
                         Load_Language(str2)
 
                     Case "downloaddir"
-                        TextBox_downloaddir.Text = str2
+                        TextBox_downloaddir.Text = Mid(Line, InStr(Line, "=") + 1)
 
                     Case "autoclearsong"
                         CheckBox_clearsong.Checked = CBool(str2)
@@ -229,7 +230,7 @@ Partial Public Class Panel
                         CheckBox_externalplayer.Checked = CBool(str2)
 
                     Case "externalplayerpath"
-                        TextBox_externalplayer.Text = str2
+                        TextBox_externalplayer.Text = Mid(Line, InStr(Line, "=") + 1)
 
                     Case "playsounds"
                         CheckBox_playsounds.Checked = CBool(str2)

@@ -20,6 +20,8 @@ Partial Public Class Panel
                         Form_Update.Button_Update.Enabled = False
                         Form_Update.Button_Update.Text = CurrentLanguage.Button_Update_SearchForUpdate
                         Form_Update.ShowDialog()
+                        'Install: the program closes once the dialog has returned
+                        If Form_Update.DialogResult = Windows.Forms.DialogResult.OK Then Me.Close()
                     End If
                 Catch ex As Exception
                 End Try

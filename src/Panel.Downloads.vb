@@ -95,8 +95,8 @@ Partial Public Class Panel
                 If Found = -1 Then Found = i
             End If
         Next
-        If Found <> -1 Then Return Found
-        'A song list arrives under its own file name: the user's list entry takes that name
+        'A song list arrives under its own file name: the user's list entry still waiting for it
+        'takes that name, before a list of the same name that arrived earlier
         If LCase(Strings.Right(File, 4)) = ".txt" Or LCase(Strings.Right(File, 4)) = ".zip" Then
             For i As Integer = 0 To DL_Array.Length - 1
                 If LCase(DL_Array(i).Username) = LCase(User) And DL_Array(i).IsSonglist = True And DL_Array(i).Filename = CurrentLanguage.SongList Then
@@ -105,7 +105,7 @@ Partial Public Class Panel
                 End If
             Next
         End If
-        Return -1
+        Return Found
     End Function
 
     ''' <summary>
@@ -140,7 +140,8 @@ Partial Public Class Panel
             Target = PathInside(System.Environment.ExpandEnvironmentVariables("%TEMP%"), DL_Array(i).Filename)
         Else
             Target = PathInside(TextBox_downloaddir.Text, DL_Array(i).Filename)
-            If IO.File.Exists(Target) Then
+            'A file shorter than the offer is an unfinished download: it is received again over it
+            If IO.File.Exists(Target) AndAlso FileLen(Target) >= DL_Array(i).Filesize Then
                 WriteToLog(CurrentLanguage.Log_File_Exists, DL_Array(i).Filename, DL_Array(i).Username)
                 DL_Array(i).Status = CurrentLanguage.Download_fileexists
                 ListView_download.Items(i).SubItems(4).Text = DL_Array(i).Status

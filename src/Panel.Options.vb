@@ -80,6 +80,12 @@ Partial Public Class Panel
         If OFD.ShowDialog() = Windows.Forms.DialogResult.OK Then TextBox_externalplayer.Text = OFD.FileName
     End Sub
 
+    Private Sub CheckBox_externalplayer_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox_externalplayer.CheckedChanged
+        'the player's path and its Browse... follow the check box
+        TextBox_externalplayer.Enabled = CheckBox_externalplayer.Checked
+        Set_Button_Status(Button_externalplayer_browse, CheckBox_externalplayer.Checked)
+    End Sub
+
     Private Sub Button_restoredefault_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_restoredefault.Click
         'Panel_FormClosed deletes the user's folder, so the next start is a first start
         If MessageBox.Show(CurrentLanguage.Restore_Default_Message, "", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1) = Windows.Forms.DialogResult.Yes Then

@@ -62,21 +62,46 @@ Public Class DownloadTests
             Server.Send(Accepted(Server.Nick, "song-one.mp3", 1, 2))
             Assert.IsTrue(Pump(Function() Row.SubItems(4).Text = "Queued #1"))
 
-            ' The bot's DCC SEND, and its bytes to the program's connection
-            Dim Bytes(40000) As Byte
-            Dim Random As New Random(5)
-            Random.NextBytes(Bytes)
-            Dim Listener As New TcpListener(IPAddress.Loopback, 0)
-            Listener.Start()
-            Server.Send(":BotA!a@127.0.0.1 PRIVMSG " & Server.Nick & " :" & Chr(1) & "DCC SEND song-one.mp3 2130706433 " & CType(Listener.LocalEndpoint, IPEndPoint).Port & " " & Bytes.Length & Chr(1))
-            Assert.IsTrue(Pump(Function() Listener.Pending))
-            Using Client = Listener.AcceptTcpClient()
-                Client.GetStream().Write(Bytes, 0, Bytes.Length)
-                Assert.IsTrue(Pump(Function() Row.SubItems(4).Text = "Completed"))
-            End Using
-            Listener.Stop()
+            Dim Bytes = SendFile(Server, "song-one.mp3", Row)
             Assert.AreEqual(Bytes, File.ReadAllBytes(Path.Combine(DownloadDir, "song-one.mp3")))
             Assert.AreEqual(100, P.DL_Array(0).Progressbar.Value)
+        End Using
+    End Sub
+
+    ' Plays the bot's DCC SEND of the file and sends its bytes to the program's connection, until
+    ' the row shows it completed; returns the bytes.
+    Private Function SendFile(ByVal Server As FakeIrcServer, ByVal Name As String, ByVal Row As ListViewItem) As Byte()
+        Dim Bytes(40000) As Byte
+        Dim Random As New Random(5)
+        Random.NextBytes(Bytes)
+        Dim Listener As New TcpListener(IPAddress.Loopback, 0)
+        Listener.Start()
+        Server.Send(":BotA!a@127.0.0.1 PRIVMSG " & Server.Nick & " :" & Chr(1) & "DCC SEND " & Name & " 2130706433 " & CType(Listener.LocalEndpoint, IPEndPoint).Port & " " & Bytes.Length & Chr(1))
+        Assert.IsTrue(Pump(Function() Listener.Pending))
+        Using Client = Listener.AcceptTcpClient()
+            Client.GetStream().Write(Bytes, 0, Bytes.Length)
+            Assert.IsTrue(Pump(Function() Row.SubItems(4).Text = "Completed"))
+        End Using
+        Listener.Stop()
+        Return Bytes
+    End Function
+
+    <Test>
+    Public Sub AnUnfinishedFileOfTheLastSessionIsRequestedAgainAndArrivesWhole()
+        StartPanel(extraConfig:="search_method=normal")
+        ClosePanel()
+        ' The last session's entry, its file half written
+        File.WriteAllText(Path.Combine(ProfileDir, "Downloads.txt"), "BotA" & vbTab & "song-big.mp3" & vbLf)
+        File.WriteAllText(Path.Combine(DownloadDir, "song-big.mp3"), "half")
+        Using Server As New FakeIrcServer
+            File.WriteAllText(Path.Combine(ProfileDir, "Servers.txt"), "127.0.0.1:" & Server.Port & vbLf)
+            Dim P = StartPanel(keepProfile:=True)
+            Server.Register()
+            Assert.IsNotNull(Server.WaitFor("whois BotA"))
+            Server.Send(":irc.test 319 " & Server.Nick & " BotA :#evvibex")
+            Assert.IsNotNull(Server.WaitFor("privmsg #evvibex :!BotA song-big.mp3"))
+            Dim Bytes = SendFile(Server, "song-big.mp3", P.ListView_download.Items(0))
+            Assert.AreEqual(Bytes, File.ReadAllBytes(Path.Combine(DownloadDir, "song-big.mp3")))
         End Using
     End Sub
 

@@ -81,7 +81,8 @@ Public Class OptionsTests
         Dim Server As String = Path.Combine(Profile, "update")
         Directory.CreateDirectory(Server)
         File.WriteAllText(Path.Combine(Server, "uptodate.txt"), Setup)
-        File.WriteAllText(Path.Combine(Server, Setup), "setup")
+        'the installer stand-in, built into stubs/update
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "stubs", "update", "Evvibex 8.2.9b Setup.exe"), Path.Combine(Server, Setup))
         P.UpdateServerPath = New Uri(Server).AbsoluteUri & "/"
         P.TabControl_main.SelectedTab = P.TabPage_options
         P.TreeView_options.SelectedNode = P.TreeView_options.Nodes(0)
@@ -96,7 +97,7 @@ Public Class OptionsTests
     End Function
 
     <Test>
-    Public Sub ForcedUpdateCheckFindsNewVersionAndDownloadsIt()
+    Public Sub ForcedUpdateCheckFindsNewVersionDownloadsAndInstallsIt()
         Dim P = StartPanel()
         Dim Setup As String = Path.Combine(Environment.ExpandEnvironmentVariables("%TEMP%"), "Evvibex 8.2.9b Setup.exe")
         File.Delete(Setup)
@@ -108,12 +109,24 @@ Public Class OptionsTests
                 If Dialog.Button_Update.Text = P.CurrentLanguage.Button_Update_Download Then Dialog.Button_Update.PerformClick()
                 If Dialog.Button_Update.Text <> P.CurrentLanguage.Button_Update_Install Then Return False
                 Downloaded = File.Exists(Setup)
-                Dialog.Close()
+                Dialog.Button_Update.PerformClick()
                 Return True
             End Function)
         Assert.AreEqual(P.CurrentLanguage.TextBox_Update_NewVersion, Found)
         Assert.IsTrue(Downloaded)
+        'Install closes the program, which runs the setup
+        Assert.IsTrue(P.IsDisposed)
         File.Delete(Setup)
+    End Sub
+
+    <Test>
+    Public Sub ExternalPlayerPathKeepsItsCaseAndFollowsItsCheckBox()
+        Dim Player As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Evvibex.exe")
+        Dim P = StartPanel(extraConfig:="useexternalplayer=True" & vbLf & "externalplayerpath=" & Player)
+        Assert.AreEqual(Player, P.TextBox_externalplayer.Text)
+        Assert.IsTrue(P.TextBox_externalplayer.Enabled And P.Button_externalplayer_browse.Enabled)
+        P.CheckBox_externalplayer.Checked = False
+        Assert.IsFalse(P.TextBox_externalplayer.Enabled Or P.Button_externalplayer_browse.Enabled)
     End Sub
 
     <Test>

@@ -23,13 +23,18 @@ Public Class SonglistTests
     ' and waits until the program opened the list in a tab.
     Private Function SendList(ByVal P As Panel, ByVal Server As FakeIrcServer, ByVal Name As String, ByVal Bytes() As Byte) As TabPageSearch
         Assert.IsNotNull(Server.WaitFor("privmsg #evvibex :@ListBot"))
+        ' A later request is waited for anew
+        SyncLock Server.Lines
+            Server.Lines.Clear()
+        End SyncLock
         Dim Listener As New TcpListener(IPAddress.Loopback, 0)
+        Dim Count As Integer = Tabs(P).Count
         Listener.Start()
         Server.Send(":ListBot!b@127.0.0.1 PRIVMSG " & Server.Nick & " :" & Chr(1) & "DCC SEND " & Name & " 2130706433 " & CType(Listener.LocalEndpoint, IPEndPoint).Port & " " & Bytes.Length & Chr(1))
         Assert.IsTrue(Pump(Function() Listener.Pending))
         Using Client = Listener.AcceptTcpClient()
             Client.GetStream().Write(Bytes, 0, Bytes.Length)
-            Assert.IsTrue(Pump(Function() Tabs(P).Last().IsSonglist AndAlso Not P.BackgroundWorker_songlists.IsBusy, 20000))
+            Assert.IsTrue(Pump(Function() Tabs(P).Count > Count AndAlso Tabs(P).Last().IsSonglist AndAlso Not P.BackgroundWorker_songlists.IsBusy, 20000))
         End Using
         Listener.Stop()
         Return Tabs(P).Last()
@@ -90,7 +95,7 @@ Public Class SonglistTests
     End Sub
 
     <Test>
-    Public Sub AStoredListIsListedAgainAfterARestartAndViewOpensIt()
+    Public Sub AListAskedForTwiceArrivesTwiceAndIsListedAgainAfterARestart()
         Using Server As New FakeIrcServer
             Dim P = StartJoined(Server)
             Advert(Server)
@@ -99,6 +104,11 @@ Public Class SonglistTests
             P.ListView_songlists.Items(0).Selected = True
             P.Button_songlists_update.PerformClick()
             SendList(P, Server, "ListBot.txt", ListText())
+            ' Asked for again in the same session, it arrives again and no row waits
+            P.Button_songlists_update.PerformClick()
+            SendList(P, Server, "ListBot.txt", ListText())
+            Assert.AreEqual(2, Tabs(P).Where(Function(t) t.IsSonglist).Count())
+            Assert.AreEqual({"Completed", "Completed"}, P.ListView_download.Items.Cast(Of ListViewItem).Select(Function(r) r.SubItems(4).Text).ToArray())
         End Using
 
         Dim Again = StartPanel(keepProfile:=True)

@@ -44,7 +44,7 @@ Public Module TestSupport
         End If
         If Not keepProfile Then
             Profile = Path.Combine(Path.GetTempPath(), "evvibex-test-" & Guid.NewGuid().ToString("N"))
-            DownloadDir = Path.Combine(Profile, "downloads")
+            DownloadDir = Path.Combine(Profile, "Downloads")
             Directory.CreateDirectory(DownloadDir)
             Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", Profile)
             If Not fresh Then
