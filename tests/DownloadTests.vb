@@ -68,21 +68,12 @@ Public Class DownloadTests
         End Using
     End Sub
 
-    ' Plays the bot's DCC SEND of the file and sends its bytes to the program's connection, until
-    ' the row shows it completed; returns the bytes.
+    ' BotA sends the file, until the row shows it completed; returns its bytes.
     Private Function SendFile(ByVal Server As FakeIrcServer, ByVal Name As String, ByVal Row As ListViewItem) As Byte()
         Dim Bytes(40000) As Byte
         Dim Random As New Random(5)
         Random.NextBytes(Bytes)
-        Dim Listener As New TcpListener(IPAddress.Loopback, 0)
-        Listener.Start()
-        Server.Send(":BotA!a@127.0.0.1 PRIVMSG " & Server.Nick & " :" & Chr(1) & "DCC SEND " & Name & " 2130706433 " & CType(Listener.LocalEndpoint, IPEndPoint).Port & " " & Bytes.Length & Chr(1))
-        Assert.IsTrue(Pump(Function() Listener.Pending))
-        Using Client = Listener.AcceptTcpClient()
-            Client.GetStream().Write(Bytes, 0, Bytes.Length)
-            Assert.IsTrue(Pump(Function() Row.SubItems(4).Text = "Completed"))
-        End Using
-        Listener.Stop()
+        Server.SendDcc("BotA", Name, Bytes, Function() Row.SubItems(4).Text = "Completed")
         Return Bytes
     End Function
 

@@ -1,5 +1,3 @@
-Imports System.Net
-Imports System.Net.Sockets
 Imports System.Text
 Imports Evvibex
 
@@ -27,16 +25,8 @@ Public Class SonglistTests
         SyncLock Server.Lines
             Server.Lines.Clear()
         End SyncLock
-        Dim Listener As New TcpListener(IPAddress.Loopback, 0)
         Dim Count As Integer = Tabs(P).Count
-        Listener.Start()
-        Server.Send(":ListBot!b@127.0.0.1 PRIVMSG " & Server.Nick & " :" & Chr(1) & "DCC SEND " & Name & " 2130706433 " & CType(Listener.LocalEndpoint, IPEndPoint).Port & " " & Bytes.Length & Chr(1))
-        Assert.IsTrue(Pump(Function() Listener.Pending))
-        Using Client = Listener.AcceptTcpClient()
-            Client.GetStream().Write(Bytes, 0, Bytes.Length)
-            Assert.IsTrue(Pump(Function() Tabs(P).Count > Count AndAlso Tabs(P).Last().IsSonglist AndAlso Not P.BackgroundWorker_songlists.IsBusy, 20000))
-        End Using
-        Listener.Stop()
+        Server.SendDcc("ListBot", Name, Bytes, Function() Tabs(P).Count > Count AndAlso Tabs(P).Last().IsSonglist AndAlso Not P.BackgroundWorker_songlists.IsBusy, 20000)
         Return Tabs(P).Last()
     End Function
 

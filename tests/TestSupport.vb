@@ -198,6 +198,22 @@ Public Class FakeIrcServer
     End Sub
 
     ''' <summary>
+    ''' Plays the bot's DCC SEND of the file: offers it, sends its bytes to the program's connection
+    ''' and pumps until the program has taken them (the condition holds).
+    ''' </summary>
+    Public Sub SendDcc(ByVal Bot As String, ByVal Name As String, ByVal Bytes() As Byte, ByVal Taken As Func(Of Boolean), Optional ByVal timeoutMs As Integer = 10000)
+        Dim Listener As New TcpListener(IPAddress.Loopback, 0)
+        Listener.Start()
+        Send(":" & Bot & "!b@127.0.0.1 PRIVMSG " & Nick & " :" & Chr(1) & "DCC SEND " & Name & " 2130706433 " & CType(Listener.LocalEndpoint, IPEndPoint).Port & " " & Bytes.Length & Chr(1))
+        Assert.IsTrue(Pump(Function() Listener.Pending))
+        Using Client = Listener.AcceptTcpClient()
+            Client.GetStream().Write(Bytes, 0, Bytes.Length)
+            Assert.IsTrue(Pump(Taken, timeoutMs))
+        End Using
+        Listener.Stop()
+    End Sub
+
+    ''' <summary>
     ''' Waits for the client's registration, then welcomes it (001) and confirms its join of
     ''' channel (366), as a server does.
     ''' </summary>
