@@ -9,7 +9,8 @@ Partial Public Class Panel
             If LastUpdateCheck < Now.AddDays(-7) Or ForceUpdate Then
                 LastUpdateCheck = Now
                 Try
-                    BackgroundWorker_Update.RunWorkerAsync()
+                    'a check already running fills in the dialog when it completes
+                    If Not BackgroundWorker_Update.IsBusy Then BackgroundWorker_Update.RunWorkerAsync()
                     If ForceUpdate Then
                         Form_Update.Text = CurrentLanguage.Update_Title
                         Form_Update.Label_Update.Text = CurrentLanguage.TextBox_Update_SearchingForUpdate
@@ -56,7 +57,7 @@ Partial Public Class Panel
                     Form_Update.Label_Update.Text = CurrentLanguage.TextBox_Update_NewVersion
                     Form_Update.Button_Update.Text = CurrentLanguage.Button_Update_Download
                     If ForceUpdate = False Then
-                        If File.Exists(Environment.ExpandEnvironmentVariables("%TEMP%") & "\" & WebsiteVersion) Then
+                        If File.Exists(Environment.ExpandEnvironmentVariables("%TEMP%") & "\" & Replace(WebsiteVersion, ".tmp", ".exe")) Then
                             UpdatePending = True
                         Else
                             Try
@@ -86,7 +87,7 @@ Partial Public Class Panel
             Form_Update.Button_Update.BackgroundImage = My.Resources.button
             Form_Update.Button_Update.BackColor = Color.LightBlue
             Form_Update.Button_Update.Enabled = True
-            If File.Exists(Environment.ExpandEnvironmentVariables("%TEMP%") & "\" & WebsiteVersion) Then
+            If File.Exists(Environment.ExpandEnvironmentVariables("%TEMP%") & "\" & Replace(WebsiteVersion, ".tmp", ".exe")) Then
                 Form_Update.Label_Update.Text = CurrentLanguage.TextBox_Update_ReadyToInstall
                 Form_Update.Button_Update.Text = CurrentLanguage.Button_Update_Install
                 Form_Update.ProgressBar_Update.Style = ProgressBarStyle.Continuous
@@ -243,11 +244,11 @@ Partial Public Class Panel
         EvvibexMutex.ReleaseMutex()
         EvvibexMutex.Close()
         If UpdatePending Then
-            If File.Exists(Environment.ExpandEnvironmentVariables("%TEMP%") & "\" & WebsiteVersion) Then
+            If File.Exists(Environment.ExpandEnvironmentVariables("%TEMP%") & "\" & Replace(WebsiteVersion, ".tmp", ".exe")) Then
                 If ForceUpdate Then
-                    Shell(Chr(34) & Environment.ExpandEnvironmentVariables("%TEMP%") & "\" & WebsiteVersion & Chr(34), AppWinStyle.MinimizedFocus)
+                    Shell(Chr(34) & Environment.ExpandEnvironmentVariables("%TEMP%") & "\" & Replace(WebsiteVersion, ".tmp", ".exe") & Chr(34), AppWinStyle.MinimizedFocus)
                 Else
-                    Shell(Chr(34) & Environment.ExpandEnvironmentVariables("%TEMP%") & "\" & WebsiteVersion & Chr(34) & " /verysilent /suppressmsgboxes /norestart", AppWinStyle.MinimizedFocus)
+                    Shell(Chr(34) & Environment.ExpandEnvironmentVariables("%TEMP%") & "\" & Replace(WebsiteVersion, ".tmp", ".exe") & Chr(34) & " /verysilent /suppressmsgboxes /norestart", AppWinStyle.MinimizedFocus)
                 End If
             End If
         Else

@@ -33,9 +33,10 @@ Partial Public Class Panel
                         ' nbOfReceivedChars contains the number of received characters
                         ' Now the server message is contained in outbuffer
 
-                        ' Convert the received bytes into a string
-                        message = System.Text.Encoding.Default.GetString(outbuffer, 0, nbOfReceivedChars)
-                        words = Split(message, vbLf)
+                        ' Convert the received bytes into a string; a line cut off at its end waits for the next read
+                        message = ServerLastLine & System.Text.Encoding.Default.GetString(outbuffer, 0, nbOfReceivedChars)
+                        ServerLastLine = Mid(message, InStrRev(message, vbLf) + 1)
+                        words = Split(Microsoft.VisualBasic.Left(message, InStrRev(message, vbLf)), vbLf)
 
                         ' Now, analyze the message contained in outbuffer
                         For Each line In words
@@ -95,8 +96,7 @@ Partial Public Class Panel
 
                                             If CheckBox_playsounds.Checked = True Then PlaySound(Dir_Sounds & "\unable to connect.wav", 0, 1)
                                         Else
-                                            Timer_idle.Start()
-                                            Exit Sub
+                                            Continue For
                                         End If
                                     Else
                                         'Check if the file is valid 
@@ -112,8 +112,7 @@ Partial Public Class Panel
                                             DL_Array(ii).DCCconnexion = New System.Net.Sockets.TcpClient
                                             DCC_connect(ii)
                                         Else
-                                            Timer_idle.Start()
-                                            Exit Sub
+                                            Continue For
                                         End If
                                     End If
 
@@ -281,8 +280,7 @@ Partial Public Class Panel
                                         If ListView_songlists.Items.Count > 0 Then
                                             If ListView_songlists.FindItemWithText(channelname, False, 0, False) Is Nothing = False Then
                                                 'Already added
-                                                Timer_idle.Start()
-                                                Exit Sub
+                                                Continue For
                                             End If
                                         End If
 
@@ -312,7 +310,7 @@ Partial Public Class Panel
 
                                 If (LCase(Microsoft.VisualBasic.Left(Trim(line), 4)) = "ping" Or Microsoft.VisualBasic.Mid(LCase(line), 2, 4) = "ping") And InStr(LCase(line), "privmsg") = 0 Then
                                     DecodeColorString(vbCr & line, IRC_Colors_Array(3), True)
-                                    irc_sendcommand(Replace(LCase(Trim(line)), "ping", "PONG"))
+                                    irc_sendcommand(Replace(Trim(line), "ping", "PONG", 1, 1, CompareMethod.Text))
                                 End If
 
                                 If InStr(line, "ERROR :Closing Link: " & Nickname) <> 0 Then
@@ -475,8 +473,7 @@ Partial Public Class Panel
                                                 CSEChannelInfo = ""
                                                 Timer_DCCchat_pause.Stop()
                                                 Timer_DCCchat.Start()
-                                                Timer_idle.Start()
-                                                Exit Sub
+                                                Continue For
                                             End If
 
                                             Dim templist As New List(Of String)

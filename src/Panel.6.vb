@@ -20,12 +20,14 @@ Partial Public Class Panel
 
             If Not DL_Array Is Nothing Then
                 For i = 0 To DL_Array.Length - 1
+                    ' The bound was taken before finished entries were cleared from the list.
+                    If i > DL_Array.Length - 1 Then Exit For
                     If DL_Array(i).Status = CurrentLanguage.Download_downloading Then
                         If DL_Array(i).DCCconnexion.Connected = True Then
-                            If DateAndTime.Now.Subtract(DL_Array(i).Download_speed_oldtime).Seconds >= 2 Then
-                                ' Assumes a window of two seconds: 409600 new bytes give 409600 /
-                                ' 2 / 1024 = 200 KB/s.
-                                DL_Array(i).Download_speed = (DL_Array(i).Downloaded_size - DL_Array(i).Downloaded_size_oldsize) / 2 / 1024 'KB/s
+                            If DateAndTime.Now.Subtract(DL_Array(i).Download_speed_oldtime).TotalSeconds >= 2 Then
+                                ' Over a window of at least two seconds: 409600 new bytes in 2
+                                ' seconds give 409600 / 2 / 1024 = 200 KB/s.
+                                DL_Array(i).Download_speed = (DL_Array(i).Downloaded_size - DL_Array(i).Downloaded_size_oldsize) / DateAndTime.Now.Subtract(DL_Array(i).Download_speed_oldtime).TotalSeconds / 1024 'KB/s
                                 DL_Array(i).Downloaded_size_oldsize = DL_Array(i).Downloaded_size
                                 DL_Array(i).Download_speed_oldtime = DateAndTime.Now()
                                 ListView_download.Items(i).SubItems(2).Text = DL_Array(i).Download_speed & " KB/s"
@@ -58,9 +60,13 @@ Partial Public Class Panel
                                     If CheckBox_convertunderscore.Checked = True And InStr(DL_Array(i).Filename, "_") <> Nothing And DL_Array(i).IsSonglist = False Then
                                         ' RenameFile takes a bare new name, not a path. Filename
                                         ' is updated afterwards so later steps find the renamed
-                                        ' file.
-                                        My.Computer.FileSystem.RenameFile(PathInside(TextBox_downloaddir.Text, DL_Array(i).Filename), Replace(DL_Array(i).Filename, "_", " "))
-                                        DL_Array(i).Filename = Replace(DL_Array(i).Filename, "_", " ")
+                                        ' file. Where a file already has the new name, the
+                                        ' download keeps its underscores.
+                                        Try
+                                            My.Computer.FileSystem.RenameFile(PathInside(TextBox_downloaddir.Text, DL_Array(i).Filename), Replace(DL_Array(i).Filename, "_", " "))
+                                            DL_Array(i).Filename = Replace(DL_Array(i).Filename, "_", " ")
+                                        Catch ex As Exception
+                                        End Try
                                     End If
 
                                     'next step - mark files
@@ -93,16 +99,16 @@ Partial Public Class Panel
                                             ' named like the file without ".zip", and only the
                                             ' first file in it is used. Failures here are
                                             ' swallowed, and the File.Exists check below then
-                                            ' skips parsing.
+                                            ' skips parsing, also of an older list.
                                             Dim TempFolder As String = PathInside(System.Environment.ExpandEnvironmentVariables("%TEMP%"), Replace(LCase(DL_Array(i).Filename), ".zip", ""))
-                                            UnZip(DL_Array(i).Filename)
-                                            Dim SongListFiles() As String = System.IO.Directory.GetFiles(TempFolder)
                                             Try
+                                                UnZip(DL_Array(i).Filename)
+                                                Dim SongListFiles() As String = System.IO.Directory.GetFiles(TempFolder)
                                                 System.IO.File.Copy(SongListFiles(0), SongListTarget, True)
                                                 System.IO.File.Delete(TempFile)
                                                 System.IO.Directory.Delete(TempFolder, True)
                                             Catch ex As Exception
-                                                '...just to suppress the warning
+                                                SongListTarget = Nothing
                                             End Try
                                         End If
 
@@ -150,8 +156,10 @@ Partial Public Class Panel
                             'end of fetching data from stream
                         Else 'even impossible to connect --> so close the port
                             ' The status still says downloading but the connection is gone, so the
-                            ' download is marked as failed.
+                            ' download is marked as failed and its file and connection are closed.
                             WriteToLog(CurrentLanguage.Log_File_Unable_To_Connect, DL_Array(i).Filename, DL_Array(i).Username)
+                            DL_Array(i).DCCconnexion.Close()
+                            DL_Array(i).File_output.Close()
                             ListView_download.Items(i).SubItems(2).Text = ""
                             DL_Array(i).Status = CurrentLanguage.Download_unable_to_connect
                             DL_Array(i).Progressbar.ProgressBarColor = Color.Red
@@ -216,8 +224,11 @@ Partial Public Class Panel
                         Dim CSEBytes_read As Integer
                         CSEBytes_read = CSEreader.Read(CSEread_buffer, 0, DCCchat.ReceiveBufferSize)
                         Dim CSEDataSplit() As String
-                        Tmp_Data = (System.Text.Encoding.Default.GetString(CSEread_buffer, 0, CSEBytes_read)).ToString
-                        ' Replies are split into lines at LF, and blank lines are skipped.
+                        Tmp_Data = CSELastLine & (System.Text.Encoding.Default.GetString(CSEread_buffer, 0, CSEBytes_read)).ToString
+                        ' Replies are split into lines at LF, and blank lines are skipped. A line cut
+                        ' off at the end of the read waits in CSELastLine for the next read.
+                        CSELastLine = Mid(Tmp_Data, InStrRev(Tmp_Data, Chr(10)) + 1)
+                        Tmp_Data = Microsoft.VisualBasic.Left(Tmp_Data, InStrRev(Tmp_Data, Chr(10)))
                         CSEDataSplit = Split(Tmp_Data, Chr(10))
                         For Each CSESinglePackage As String In CSEDataSplit
                             If Trim(CSESinglePackage) <> "" Then
@@ -244,11 +255,11 @@ Partial Public Class Panel
                                         ' it. The user name runs up to the next space.
                                         Dim username_start As Integer = InStr(CSESinglePackage, "Matches found in listfile for") + 30
                                         Dim CSEusernameTemp As String = Mid(CSESinglePackage, username_start, InStr(username_start, CSESinglePackage, " ") - username_start)
-                                        ' Keeps everything from the line break after this line
-                                        ' onward, so the remaining lines can be replayed from
-                                        ' CSELastBuffer after the whois reply. Timer_DCCchat is
-                                        ' not restarted on this exit.
-                                        CSELastBuffer = Mid(Tmp_Data, (InStr(Tmp_Data, CSESinglePackagePreDecoded) + Len(CSESinglePackagePreDecoded)))
+                                        ' Keeps everything after this line's break, so the
+                                        ' remaining lines can be replayed from CSELastBuffer after
+                                        ' the whois reply; nothing is left when it was the last
+                                        ' line. Timer_DCCchat is not restarted on this exit.
+                                        CSELastBuffer = Mid(Tmp_Data, (InStr(Tmp_Data, CSESinglePackagePreDecoded) + Len(CSESinglePackagePreDecoded)) + 1)
                                         CSEUsernameWhois = LCase(CSEusernameTemp)
                                         Timer_DCCchat_pause.Start()
                                         irc_sendcommand("whois " & CSEusernameTemp)
@@ -345,7 +356,7 @@ Partial Public Class Panel
                                     Dim CSEusernameTemp As String = Mid(CSESinglePackage, username_start, InStr(username_start, CSESinglePackage, " ") - username_start)
                                     ' Same cut as in the socket branch, but taken from the buffer
                                     ' being replayed.
-                                    CSELastBuffer = Mid(CSELastBuffer, (InStr(CSELastBuffer, CSESinglePackagePreDecoded) + Len(CSESinglePackagePreDecoded)))
+                                    CSELastBuffer = Mid(CSELastBuffer, (InStr(CSELastBuffer, CSESinglePackagePreDecoded) + Len(CSESinglePackagePreDecoded)) + 1)
                                     CSEUsernameWhois = LCase(CSEusernameTemp)
                                     Timer_DCCchat_pause.Start()
                                     irc_sendcommand("whois " & CSEusernameTemp)

@@ -40,8 +40,10 @@ Partial Public Class Panel
         If Not reader Is Nothing Then reader.Close()
         TCPserver.Close()
         TCPserver = New System.Net.Sockets.TcpClient
+        ServerLastLine = ""
         DCCchat.Close()
         DCCchat = New System.Net.Sockets.TcpClient
+        CSELastLine = ""
         Channel_Joined_Array.Clear()
 
         ToolStripStatusLabel_serverstatus.Image = Nothing

@@ -116,6 +116,7 @@ Partial Public Class Panel
     Private reader As System.IO.StreamReader
     Private writer As System.IO.StreamWriter
     Private Nickname As String
+    Private ServerLastLine As String 'the unfinished last line of a read, completed by the next one
 
     'DCC
     Private DCCchat As System.Net.Sockets.TcpClient
@@ -140,6 +141,7 @@ Partial Public Class Panel
     Private CSEQueueInfo As String
     Private CSEChannelInfo As String
     Private CSELastBuffer As String
+    Private CSELastLine As String 'the unfinished last line of a read, completed by the next one
     Private CSESearchPending As String
     ''' <summary>
     ''' Both flags start False, so no channel join or whois is treated as pending at startup.

@@ -73,8 +73,11 @@ Public Class CSETests
         Dim Tab = Search(P, "two words")
         Assert.AreEqual(".search *two*words*", ChatReader.ReadLine())
 
-        Say("Matches found in listfile for BotA (1 matches)", "!BotA two words.mp3  ::INFO:: 3.4MB", "CSEv2 is Ready")
+        ' The answer's line is cut across two reads
+        Dim Cut = System.Text.Encoding.ASCII.GetBytes("Matches found in listfile for BotA (1 matches)" & vbLf & "!BotA two wo")
+        Chat.GetStream().Write(Cut, 0, Cut.Length)
         Assert.IsNotNull(Server.WaitFor("whois BotA"))
+        Say("rds.mp3  ::INFO:: 3.4MB", "CSEv2 is Ready")
         Server.Send(":irc.test 319 " & Server.Nick & " BotA :@#bots")
         Assert.IsTrue(Pump(Function() Not GetPrivate(P, "CSEisSearching")))
         Assert.AreEqual({"BotA", "two words.mp3", "3.4MB"}, Enumerable.Range(1, 3).Select(Function(c) Tab.ListViewResults.Items(0).SubItems(c).Text).ToArray())

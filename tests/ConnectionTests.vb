@@ -20,6 +20,10 @@ Public Class ConnectionTests
             Assert.That(Pump(Function() P.ToolStripStatusLabel_serverstatus.Text = "Connected"), [Is].True)
             Assert.That(P.ToolStripStatusLabel_servername.Text, [Is].EqualTo("127.0.0.1:" & Server.Port))
             Assert.That(P.ToolStripDropDownButton_Channel.Text, [Is].EqualTo("#evvibex"))
+
+            ' The server's ping is answered with its token as sent
+            Server.Send("PING :Irc.Test-ping")
+            Assert.That(Server.WaitFor("PONG"), [Is].EqualTo("PONG :Irc.Test-ping"))
         End Using
     End Sub
 

@@ -97,6 +97,25 @@ Public Class DownloadTests
     End Sub
 
     <Test>
+    Public Sub UnderscoresBecomeSpacesUnlessAFileHasThatNameAlready()
+        Using Server As New FakeIrcServer
+            Dim P = StartJoined(Server)
+            P.CheckBox_convertunderscore.Checked = True
+            File.WriteAllText(Path.Combine(DownloadDir, "song two.mp3"), "older")
+            Dim Names() As String = {"song_one.mp3", "song_two.mp3"}
+            Dim Tab = ResultsTab(P, "BotA", Names)
+            For Row = 0 To 1
+                Download(Tab, Row)
+                Assert.IsNotNull(Server.WaitFor("privmsg #evvibex :!BotA " & Names(Row)))
+                SendFile(Server, Names(Row), P.ListView_download.Items(Row))
+            Next
+            Assert.IsTrue(File.Exists(Path.Combine(DownloadDir, "song one.mp3")))
+            Assert.IsTrue(File.Exists(Path.Combine(DownloadDir, "song_two.mp3")))
+            Assert.AreEqual("older", File.ReadAllText(Path.Combine(DownloadDir, "song two.mp3")))
+        End Using
+    End Sub
+
+    <Test>
     Public Sub FindSongMatchFindsTheUsersEntryForTheFileWithoutCase()
         Dim P = Start()
         Rules = P

@@ -96,19 +96,23 @@ Public Class OptionsTests
         Return Found
     End Function
 
-    <Test>
-    Public Sub ForcedUpdateCheckFindsNewVersionDownloadsAndInstallsIt()
+    ' The server may name the setup .tmp: it is saved, found and run as the .exe
+    <TestCase("Evvibex 8.2.9b Setup.exe")>
+    <TestCase("Evvibex 8.2.9b Setup.tmp")>
+    Public Sub ForcedUpdateCheckFindsNewVersionDownloadsAndInstallsIt(ByVal Served As String)
         Dim P = StartPanel()
         Dim Setup As String = Path.Combine(Environment.ExpandEnvironmentVariables("%TEMP%"), "Evvibex 8.2.9b Setup.exe")
         File.Delete(Setup)
         Dim Downloaded As Boolean = False
-        Dim Found As String = ForcedUpdateCheck(P, "Evvibex 8.2.9b Setup.exe",
+        Dim Found As String = ForcedUpdateCheck(P, Served,
             Function(Dialog)
-                'Download, then it offers Install
+                'Download, then it offers Install (Close where the download failed)
                 If Not Dialog.Button_Update.Enabled Then Return False
-                If Dialog.Button_Update.Text = P.CurrentLanguage.Button_Update_Download Then Dialog.Button_Update.PerformClick()
-                If Dialog.Button_Update.Text <> P.CurrentLanguage.Button_Update_Install Then Return False
-                Downloaded = File.Exists(Setup)
+                If Dialog.Button_Update.Text = P.CurrentLanguage.Button_Update_Download Then
+                    Dialog.Button_Update.PerformClick()
+                    Return False
+                End If
+                Downloaded = File.Exists(Setup) And Dialog.Button_Update.Text = P.CurrentLanguage.Button_Update_Install
                 Dialog.Button_Update.PerformClick()
                 Return True
             End Function)

@@ -35,7 +35,10 @@ Public Class SearchTests
             Assert.AreEqual(P.CurrentLanguage.Search_in_progress, Tab.ListViewResults.Items(0).SubItems(2).Text)
 
             Server.Send(":BotA!a@127.0.0.1 PRIVMSG " & Server.Nick & " :!BotA Two Words - Song.mp3  ::INFO:: 3.4MB")
-            Server.Send(":BotB!b@127.0.0.1 PRIVMSG " & Server.Nick & " :!BotB two_words live.ogg  ::INFO:: 812KB")
+            ' A line cut across two reads is read whole
+            Server.Send(":BotB!b@127.0.0.1 PRIVMSG " & Server.Nick & " :!BotB two_wo", False)
+            Wait(300)
+            Server.Send("rds live.ogg  ::INFO:: 812KB")
             Assert.IsTrue(Pump(Function() Tab.ListViewResults.Items.Count = 2 AndAlso Tab.MatchesCount = 2))
             Assert.AreEqual({"1", "BotA", "Two Words - Song.mp3", "3.4MB"}, Enumerable.Range(0, 4).Select(Function(c) Tab.ListViewResults.Items(0).SubItems(c).Text).ToArray())
             Assert.AreEqual("BotB", Tab.ListViewResults.Items(1).SubItems(1).Text)

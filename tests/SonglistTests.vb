@@ -30,9 +30,10 @@ Public Class SonglistTests
         Return Tabs(P).Last()
     End Function
 
-    ' The channel's advert of ListBot's list, as the bots send it: a row of the Lists tab.
-    Private Sub Advert(ByVal Server As FakeIrcServer)
-        Server.Send(":ListBot!b@127.0.0.1 PRIVMSG #evvibex :<ListBot> Files of music Type: @ListBot for my list of " & Chr(2) & "2" & Chr(2) & " files - @find words to search them")
+    ' The channel's advert of ListBot's list, as the bots send it: a row of the Lists tab. The
+    ' following lines come in the same read.
+    Private Sub Advert(ByVal Server As FakeIrcServer, Optional ByVal Following As String = "")
+        Server.Send(":ListBot!b@127.0.0.1 PRIVMSG #evvibex :<ListBot> Files of music Type: @ListBot for my list of " & Chr(2) & "2" & Chr(2) & " files - @find words to search them" & Following)
     End Sub
 
     Private Function ListText() As Byte()
@@ -72,6 +73,10 @@ Public Class SonglistTests
             ' An advertised list is fetched by View
             Advert(Server)
             Assert.IsTrue(Pump(Function() P.ListView_songlists.Items.Count = 1))
+            ' Advertised again, the list is not listed twice, and the lines read with it are handled
+            Advert(Server, vbCrLf & "PING :again")
+            Assert.IsNotNull(Server.WaitFor("PONG :again"))
+            Assert.AreEqual(1, P.ListView_songlists.Items.Count)
             P.TabControl_main.SelectedTab = P.TabPage_lists
             P.ListView_songlists.Items(0).Selected = True
             Assert.AreEqual(P.CurrentLanguage.Button_songlists_view_download, P.Button_songlists_view.Text)

@@ -193,8 +193,9 @@ Public Class FakeIrcServer
         Return Found
     End Function
 
-    Public Sub Send(ByVal line As String)
-        Writer.WriteLine(line)
+    ' Sends the line; not Whole, it is left without its line end, as a read may cut it.
+    Public Sub Send(ByVal line As String, Optional ByVal Whole As Boolean = True)
+        If Whole Then Writer.WriteLine(line) Else Writer.Write(line)
     End Sub
 
     ''' <summary>
