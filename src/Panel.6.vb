@@ -24,10 +24,11 @@ Partial Public Class Panel
                     If i > DL_Array.Length - 1 Then Exit For
                     If DL_Array(i).Status = CurrentLanguage.Download_downloading Then
                         If DL_Array(i).DCCconnexion.Connected = True Then
-                            If DateAndTime.Now.Subtract(DL_Array(i).Download_speed_oldtime).TotalSeconds >= 2 Then
+                            Dim Speed_window As Double = DateAndTime.Now.Subtract(DL_Array(i).Download_speed_oldtime).TotalSeconds
+                            If Speed_window >= 2 Then
                                 ' Over a window of at least two seconds: 409600 new bytes in 2
                                 ' seconds give 409600 / 2 / 1024 = 200 KB/s.
-                                DL_Array(i).Download_speed = (DL_Array(i).Downloaded_size - DL_Array(i).Downloaded_size_oldsize) / DateAndTime.Now.Subtract(DL_Array(i).Download_speed_oldtime).TotalSeconds / 1024 'KB/s
+                                DL_Array(i).Download_speed = (DL_Array(i).Downloaded_size - DL_Array(i).Downloaded_size_oldsize) / Speed_window / 1024 'KB/s
                                 DL_Array(i).Downloaded_size_oldsize = DL_Array(i).Downloaded_size
                                 DL_Array(i).Download_speed_oldtime = DateAndTime.Now()
                                 ListView_download.Items(i).SubItems(2).Text = DL_Array(i).Download_speed & " KB/s"
