@@ -777,8 +777,8 @@ Partial Public Class Panel
             ' A generated name is one letter, then five letters alternating between consonant and
             ' vowel, then two digits: eight characters, such as "obakef42" or "tamori07". Mid is
             ' 1-based, so Next(n) + 1 gives positions 1 to n.
-            Nickname &= Convert.ToString(random.Next(10))
-            Nickname &= Convert.ToString(random.Next(10))
+            Nickname &= random.Next(10)
+            Nickname &= random.Next(10)
 
         End If
 

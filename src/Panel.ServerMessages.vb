@@ -10,7 +10,6 @@ Partial Public Class Panel
             Dim iii As Integer
             Dim iv As Integer
             Dim ixi As Integer
-            Dim ixvi As String
             Dim ixvii As Integer
             Dim ixviii As Integer
             Dim ixix As Integer
@@ -380,20 +379,17 @@ Partial Public Class Panel
                                         'Start download
                                         CSE_JoiningChannel = False
                                         If Not DL_Array Is Nothing Then
-                                            Dim channel As String
                                             For ixi = 0 To DL_Array.Length - 1
                                                 If LCase(DL_Array(ixi).Channel) = LCase(find_channel) And DL_Array(ixi).Requested = False Then
                                                     If DL_Array(ixi).Filename = CurrentLanguage.SongList Then
-                                                        channel = "privmsg " & DL_Array(ixi).Channel & " :@" & DL_Array(ixi).Username
-                                                        irc_sendcommand(channel)
+                                                        irc_sendcommand("privmsg " & DL_Array(ixi).Channel & " :@" & DL_Array(ixi).Username)
                                                         DL_Array(ixi).Requested = True
                                                         DL_Array(ixi).Status = CurrentLanguage.Download_requested
                                                         ListView_download.Items(ixi).SubItems(4).Text = DL_Array(ixi).Status
                                                         Timer_LastRequest.Start()
                                                         Exit For
                                                     ElseIf AllowedRequest(DL_Array(ixi).Username) = True Then
-                                                        channel = "privmsg " & DL_Array(ixi).Channel & " :!" & DL_Array(ixi).Username & " " & DL_Array(ixi).Filename
-                                                        irc_sendcommand(channel)
+                                                        irc_sendcommand("privmsg " & DL_Array(ixi).Channel & " :!" & DL_Array(ixi).Username & " " & DL_Array(ixi).Filename)
                                                         DL_Array(ixi).Requested = True
                                                         DL_Array(ixi).Status = CurrentLanguage.Download_requested
                                                         ListView_download.Items(ixi).SubItems(4).Text = DL_Array(ixi).Status
@@ -523,25 +519,21 @@ Partial Public Class Panel
                                                         End If
                                                     Next
                                                     If join = True Then
-                                                        Dim channel As String
                                                         CSE_JoiningChannel = True
-                                                        channel = "join " & CSEChannelInfo
-                                                        irc_sendcommand(channel)
+                                                        irc_sendcommand("join " & CSEChannelInfo)
                                                     Else
 
                                                         For ixviii = 0 To DL_Array.Length - 1
                                                             If LCase(DL_Array(ixviii).Channel) = LCase(CSEChannelInfo) And DL_Array(ixviii).Requested = False Then
                                                                 If DL_Array(ixviii).Filename = CurrentLanguage.SongList Then
-                                                                    ixvi = "privmsg " & DL_Array(ixviii).Channel & " :@" & DL_Array(ixviii).Username
-                                                                    irc_sendcommand(ixvi)
+                                                                    irc_sendcommand("privmsg " & DL_Array(ixviii).Channel & " :@" & DL_Array(ixviii).Username)
                                                                     DL_Array(ixviii).Requested = True
                                                                     DL_Array(ixviii).Status = CurrentLanguage.Download_requested
                                                                     ListView_download.Items(ixviii).SubItems(4).Text = DL_Array(ixviii).Status
                                                                     Timer_LastRequest.Start()
                                                                     Exit For
                                                                 ElseIf AllowedRequest(DL_Array(ixviii).Username) = True Then
-                                                                    ixvi = "privmsg " & DL_Array(ixviii).Channel & " :!" & DL_Array(ixviii).Username & " " & DL_Array(ixviii).Filename
-                                                                    irc_sendcommand(ixvi)
+                                                                    irc_sendcommand("privmsg " & DL_Array(ixviii).Channel & " :!" & DL_Array(ixviii).Username & " " & DL_Array(ixviii).Filename)
                                                                     DL_Array(ixviii).Requested = True
                                                                     DL_Array(ixviii).Status = CurrentLanguage.Download_requested
                                                                     ListView_download.Items(ixviii).SubItems(4).Text = DL_Array(ixviii).Status

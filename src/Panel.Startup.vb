@@ -169,8 +169,7 @@ Partial Public Class Panel
         For Each item As System.IO.FileInfo In dirInfo2.GetFiles("*.txt")
 
             ' Drops the text after the last dot, so "English.txt" is listed as "English".
-            Dim StrCurrentFile As String = Strings.Left(item.Name, InStrRev(item.Name, ".") - 1)
-            ComboBox_language.Items.Add(StrCurrentFile)
+            ComboBox_language.Items.Add(Strings.Left(item.Name, InStrRev(item.Name, ".") - 1))
 
         Next
         TreeView_options.SelectedNode = TreeView_options.Nodes.Item(0)

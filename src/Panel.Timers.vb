@@ -133,10 +133,9 @@ Partial Public Class Panel
                                     Leave_Channel(i)
 
                                     If CheckBox_playsounds.Checked = True Then
-                                        Dim mySound As String = Dir_Sounds & "\completed.wav"
                                         ' Flag 1 plays the sound asynchronously, so the tick does
                                         ' not wait for it.
-                                        PlaySound(mySound, 0, 1)
+                                        PlaySound(Dir_Sounds & "\completed.wav", 0, 1)
                                     End If
 
                                     If CheckBox_clearsong.Checked = True Then
@@ -169,8 +168,7 @@ Partial Public Class Panel
                             Leave_Channel(i)
 
                             If CheckBox_playsounds.Checked = True Then
-                                Dim mySound As String = Dir_Sounds & "\unable to connect.wav"
-                                PlaySound(mySound, 0, 1)
+                                PlaySound(Dir_Sounds & "\unable to connect.wav", 0, 1)
                             End If
                         End If
                     End If
@@ -225,7 +223,7 @@ Partial Public Class Panel
                         Dim CSEBytes_read As Integer
                         CSEBytes_read = CSEreader.Read(CSEread_buffer, 0, DCCchat.ReceiveBufferSize)
                         Dim CSEDataSplit() As String
-                        Tmp_Data = CSELastLine & (System.Text.Encoding.Default.GetString(CSEread_buffer, 0, CSEBytes_read)).ToString
+                        Tmp_Data = CSELastLine & System.Text.Encoding.Default.GetString(CSEread_buffer, 0, CSEBytes_read)
                         ' Replies are split into lines at LF, and blank lines are skipped. A line cut
                         ' off at the end of the read waits in CSELastLine for the next read.
                         CSELastLine = Mid(Tmp_Data, InStrRev(Tmp_Data, Chr(10)) + 1)
@@ -470,8 +468,7 @@ Partial Public Class Panel
                 If DL_Array(i).Requested = False And DL_Array(i).Channel <> "" Then
                     ' Song lists are asked for with "@user" and skip AllowedRequest.
                     If DL_Array(i).Filename = CurrentLanguage.SongList Then
-                        Dim IRC_command = "privmsg " & DL_Array(i).Channel & " :@" & DL_Array(i).Username
-                        irc_sendcommand(IRC_command)
+                        irc_sendcommand("privmsg " & DL_Array(i).Channel & " :@" & DL_Array(i).Username)
                         DL_Array(i).Requested = True
                         DL_Array(i).Status = CurrentLanguage.Download_requested
                         ListView_download.Items(i).SubItems(4).Text = DL_Array(i).Status
@@ -480,8 +477,7 @@ Partial Public Class Panel
                     ' If this user may not be asked yet, the tick still ends here. Later entries
                     ' wait their turn, so the request order is kept.
                     If AllowedRequest(DL_Array(i).Username) = True Then ' Request all few seconds only one file
-                        Dim IRC_command = "privmsg " & DL_Array(i).Channel & " :!" & DL_Array(i).Username & " " & DL_Array(i).Filename
-                        irc_sendcommand(IRC_command)
+                        irc_sendcommand("privmsg " & DL_Array(i).Channel & " :!" & DL_Array(i).Username & " " & DL_Array(i).Filename)
                         DL_Array(i).Requested = True
                         DL_Array(i).Status = CurrentLanguage.Download_requested
                         ListView_download.Items(i).SubItems(4).Text = DL_Array(i).Status

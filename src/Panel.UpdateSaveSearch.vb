@@ -157,9 +157,9 @@ Partial Public Class Panel
             SW.WriteLine("search_method=Normal")
         End If
         SW.WriteLine("show_dl_search_tab=" & CheckBox_DownloadTab.Checked)
-        If Not Label_InterfaceColor.BackColor.ToArgb = Color.FromArgb(210, 206, 200).ToArgb Then SW.WriteLine("interface_color=" & CStr(Label_InterfaceColor.BackColor.ToArgb))
-        If Not Label_FontSample.ForeColor.ToArgb = Color.FromArgb(81, 102, 249).ToArgb Then SW.WriteLine("font_color=" & CStr(Label_FontSample.ForeColor.ToArgb))
-        If Not Label_RequestedSample.ForeColor.ToArgb = Color.FromArgb(14, 23, 137).ToArgb Then SW.WriteLine("requested_color=" & CStr(Label_RequestedSample.ForeColor.ToArgb))
+        If Not Label_InterfaceColor.BackColor.ToArgb = Color.FromArgb(210, 206, 200).ToArgb Then SW.WriteLine("interface_color=" & Label_InterfaceColor.BackColor.ToArgb)
+        If Not Label_FontSample.ForeColor.ToArgb = Color.FromArgb(81, 102, 249).ToArgb Then SW.WriteLine("font_color=" & Label_FontSample.ForeColor.ToArgb)
+        If Not Label_RequestedSample.ForeColor.ToArgb = Color.FromArgb(14, 23, 137).ToArgb Then SW.WriteLine("requested_color=" & Label_RequestedSample.ForeColor.ToArgb)
         SW.WriteLine("display_albumart=" & CheckBox_AlbumArt.Checked)
         SW.WriteLine("albumart_height=" & DL_height)
         SW.WriteLine("filetype=" & Current_FileType)
@@ -199,7 +199,7 @@ Partial Public Class Panel
             If Not DL_Array Is Nothing Then
                 For i As Integer = 0 To DL_Array.Length - 1
                     If DL_Array(i).Status = CurrentLanguage.Download_downloading Or DL_Array(i).Status = CurrentLanguage.Download_queued Or DL_Array(i).Status = CurrentLanguage.Download_requested Or DL_Array(i).Status = CurrentLanguage.Download_user_offline Or DL_Array(i).Status = "" Then
-                        SW.WriteLine(DL_Array(i).Username & CStr(vbTab) & DL_Array(i).Filename)
+                        SW.WriteLine(DL_Array(i).Username & vbTab & DL_Array(i).Filename)
                     End If
                 Next
             End If
