@@ -6,19 +6,14 @@ Partial Public Class Panel
     Private Sub Timer_idle_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer_idle.Tick
         Try
             Dim i As Integer
-            Dim ii As Integer
-            Dim iii As Integer
-            Dim iv As Integer
-            Dim ixi As Integer
-            Dim ixvii As Integer
-            Dim ixviii As Integer
-            Dim ixix As Integer
-            Dim xx As Integer
-            Dim xxvii As Integer
+            Dim i_download As Integer
+            Dim i_bot As Integer
+            Dim i_search As Integer
+            Dim i_shift As Integer
             Dim Datastream As NetworkStream
             Dim outbuffer As Byte()
             Dim line As String
-            Dim words As Array
+            Dim lines As Array
             Dim nbOfReceivedChars As Integer
             Dim message As String
             If TCPserver.Connected = True Then
@@ -35,10 +30,10 @@ Partial Public Class Panel
                         ' Convert the received bytes into a string; a line cut off at its end waits for the next read
                         message = ServerLastLine & System.Text.Encoding.Default.GetString(outbuffer, 0, nbOfReceivedChars)
                         ServerLastLine = Mid(message, InStrRev(message, vbLf) + 1)
-                        words = Split(Microsoft.VisualBasic.Left(message, InStrRev(message, vbLf)), vbLf)
+                        lines = Split(Microsoft.VisualBasic.Left(message, InStrRev(message, vbLf)), vbLf)
 
                         ' Now, analyze the message contained in outbuffer
-                        For Each line In words
+                        For Each line In lines
                             If (InStr(line, Nickname) <> 0 Or InStr(line, "NOTICE AUTH :***") <> 0) Or CheckBox_ShowAllText.Checked = True Then DecodeColorString(line, Color.White, True)
 
                             If RichTextBox_console.Text.Length >= 200000 Then
@@ -101,15 +96,15 @@ Partial Public Class Panel
                                         'Check if the file is valid 
 
 
-                                        ii = find_song_match(BotIPaddress, User)
-                                        If ii <> -1 Then
+                                        i_download = find_song_match(BotIPaddress, User)
+                                        If i_download <> -1 Then
                                             'Create a new download
                                             WriteToLog(CurrentLanguage.Log_File_Incoming, BotIPaddress, User)
-                                            DL_Array(ii).Filesize = CLng(Song)
-                                            DL_Array(ii).Port = BotPort
-                                            DL_Array(ii).IP_address = NumberToIPAddress(FileSize)
-                                            DL_Array(ii).DCCconnexion = New System.Net.Sockets.TcpClient
-                                            DCC_connect(ii)
+                                            DL_Array(i_download).Filesize = CLng(Song)
+                                            DL_Array(i_download).Port = BotPort
+                                            DL_Array(i_download).IP_address = NumberToIPAddress(FileSize)
+                                            DL_Array(i_download).DCCconnexion = New System.Net.Sockets.TcpClient
+                                            DCC_connect(i_download)
                                         Else
                                             Continue For
                                         End If
@@ -206,8 +201,8 @@ Partial Public Class Panel
                                                         allowed = CInt(Mid(line_c, i_start, InStr(i_start, line_c, " ") - i_start))
 
                                                         If Not DL_Array Is Nothing Then
-                                                            For ii = 0 To DL_Array.Length - 1
-                                                                If LCase(DL_Array(ii).Username) = LCase(User) Then DL_Array(ii).Allowed = allowed
+                                                            For i_download = 0 To DL_Array.Length - 1
+                                                                If LCase(DL_Array(i_download).Username) = LCase(User) Then DL_Array(i_download).Allowed = allowed
                                                             Next
                                                         End If
 
@@ -231,12 +226,12 @@ Partial Public Class Panel
                                         unable_to_connect = False
 
                                         If InStr(LCase(line), "servers only mode is active") <> 0 And Not DL_Array Is Nothing Then
-                                            For iii = 0 To DL_Array.Length - 1
-                                                If LCase(DL_Array(iii).Username) = LCase(User) Then
+                                            For i_download = 0 To DL_Array.Length - 1
+                                                If LCase(DL_Array(i_download).Username) = LCase(User) Then
                                                     'Move the download to 'unable to connect'
                                                     WriteToLog(CurrentLanguage.Log_File_Unable_To_Connect, "", User)
-                                                    DL_Array(iii).Status = CurrentLanguage.Download_request_denied
-                                                    ListView_download.Items(iii).SubItems(4).Text = DL_Array(iii).Status
+                                                    DL_Array(i_download).Status = CurrentLanguage.Download_request_denied
+                                                    ListView_download.Items(i_download).SubItems(4).Text = DL_Array(i_download).Status
 
                                                     unable_to_connect = True
                                                 End If
@@ -351,21 +346,21 @@ Partial Public Class Panel
                                         Dim bots_outside_channel As New List(Of String)
                                         Dim in_this_channel As Boolean
 
-                                        For iii = 0 To DL_Array.Length - 1
+                                        For i_download = 0 To DL_Array.Length - 1
                                             in_this_channel = False
 
                                             'Check if the user was already in the same channel as us
-                                            For iv = 0 To bots_outside_channel.Count - 1
-                                                If LCase(DL_Array(iii).Username) = bots_outside_channel(iv) Then
+                                            For i_bot = 0 To bots_outside_channel.Count - 1
+                                                If LCase(DL_Array(i_download).Username) = bots_outside_channel(i_bot) Then
                                                     in_this_channel = True
                                                     Exit For
                                                 End If
                                             Next
 
-                                            If in_this_channel = False And DL_Array(iii).Username <> "" Then
+                                            If in_this_channel = False And DL_Array(i_download).Username <> "" Then
                                                 'Do a /whois on the bot
-                                                irc_sendcommand("whois " & DL_Array(iii).Username)
-                                                bots_outside_channel.Add(LCase(DL_Array(iii).Username))
+                                                irc_sendcommand("whois " & DL_Array(i_download).Username)
+                                                bots_outside_channel.Add(LCase(DL_Array(i_download).Username))
                                             End If
                                         Next
                                         bots_outside_channel.Clear()
@@ -379,20 +374,20 @@ Partial Public Class Panel
                                         'Start download
                                         CSE_JoiningChannel = False
                                         If Not DL_Array Is Nothing Then
-                                            For ixi = 0 To DL_Array.Length - 1
-                                                If LCase(DL_Array(ixi).Channel) = LCase(find_channel) And DL_Array(ixi).Requested = False Then
-                                                    If DL_Array(ixi).Filename = CurrentLanguage.SongList Then
-                                                        irc_sendcommand("privmsg " & DL_Array(ixi).Channel & " :@" & DL_Array(ixi).Username)
-                                                        DL_Array(ixi).Requested = True
-                                                        DL_Array(ixi).Status = CurrentLanguage.Download_requested
-                                                        ListView_download.Items(ixi).SubItems(4).Text = DL_Array(ixi).Status
+                                            For i_download = 0 To DL_Array.Length - 1
+                                                If LCase(DL_Array(i_download).Channel) = LCase(find_channel) And DL_Array(i_download).Requested = False Then
+                                                    If DL_Array(i_download).Filename = CurrentLanguage.SongList Then
+                                                        irc_sendcommand("privmsg " & DL_Array(i_download).Channel & " :@" & DL_Array(i_download).Username)
+                                                        DL_Array(i_download).Requested = True
+                                                        DL_Array(i_download).Status = CurrentLanguage.Download_requested
+                                                        ListView_download.Items(i_download).SubItems(4).Text = DL_Array(i_download).Status
                                                         Timer_LastRequest.Start()
                                                         Exit For
-                                                    ElseIf AllowedRequest(DL_Array(ixi).Username) = True Then
-                                                        irc_sendcommand("privmsg " & DL_Array(ixi).Channel & " :!" & DL_Array(ixi).Username & " " & DL_Array(ixi).Filename)
-                                                        DL_Array(ixi).Requested = True
-                                                        DL_Array(ixi).Status = CurrentLanguage.Download_requested
-                                                        ListView_download.Items(ixi).SubItems(4).Text = DL_Array(ixi).Status
+                                                    ElseIf AllowedRequest(DL_Array(i_download).Username) = True Then
+                                                        irc_sendcommand("privmsg " & DL_Array(i_download).Channel & " :!" & DL_Array(i_download).Username & " " & DL_Array(i_download).Filename)
+                                                        DL_Array(i_download).Requested = True
+                                                        DL_Array(i_download).Status = CurrentLanguage.Download_requested
+                                                        ListView_download.Items(i_download).SubItems(4).Text = DL_Array(i_download).Status
                                                         Timer_LastRequest.Start()
                                                         Exit For
                                                     End If
@@ -487,12 +482,12 @@ Partial Public Class Panel
                                             End If
 
                                             If ListView_songlists.Items.Count > 0 Then
-                                                Dim ii_songlist As ListViewItem
-                                                ii_songlist = ListView_songlists.FindItemWithText(LCase(user), False, 0, False)
-                                                If Not ii_songlist Is Nothing Then
-                                                    ii_songlist.SubItems(1).Text = CurrentLanguage.SongList_Online
-                                                    ii_songlist.SubItems(5).Text = CSEChannelInfo
-                                                    ii_songlist.Selected = True
+                                                Dim songlist_item As ListViewItem
+                                                songlist_item = ListView_songlists.FindItemWithText(LCase(user), False, 0, False)
+                                                If Not songlist_item Is Nothing Then
+                                                    songlist_item.SubItems(1).Text = CurrentLanguage.SongList_Online
+                                                    songlist_item.SubItems(5).Text = CSEChannelInfo
+                                                    songlist_item.Selected = True
                                                     UpdateSongListButtonStatus()
                                                 End If
                                             End If
@@ -502,10 +497,10 @@ Partial Public Class Panel
                                                 Dim join As Boolean
                                                 user_in_queue = False
 
-                                                For iii = 0 To DL_Array.Length - 1
-                                                    If LCase(DL_Array(iii).Username) = LCase(user) Then
+                                                For i_download = 0 To DL_Array.Length - 1
+                                                    If LCase(DL_Array(i_download).Username) = LCase(user) Then
                                                         'Assign the channel
-                                                        DL_Array(iii).Channel = CSEChannelInfo
+                                                        DL_Array(i_download).Channel = CSEChannelInfo
                                                         user_in_queue = True
                                                     End If
                                                 Next
@@ -523,20 +518,20 @@ Partial Public Class Panel
                                                         irc_sendcommand("join " & CSEChannelInfo)
                                                     Else
 
-                                                        For ixviii = 0 To DL_Array.Length - 1
-                                                            If LCase(DL_Array(ixviii).Channel) = LCase(CSEChannelInfo) And DL_Array(ixviii).Requested = False Then
-                                                                If DL_Array(ixviii).Filename = CurrentLanguage.SongList Then
-                                                                    irc_sendcommand("privmsg " & DL_Array(ixviii).Channel & " :@" & DL_Array(ixviii).Username)
-                                                                    DL_Array(ixviii).Requested = True
-                                                                    DL_Array(ixviii).Status = CurrentLanguage.Download_requested
-                                                                    ListView_download.Items(ixviii).SubItems(4).Text = DL_Array(ixviii).Status
+                                                        For i_download = 0 To DL_Array.Length - 1
+                                                            If LCase(DL_Array(i_download).Channel) = LCase(CSEChannelInfo) And DL_Array(i_download).Requested = False Then
+                                                                If DL_Array(i_download).Filename = CurrentLanguage.SongList Then
+                                                                    irc_sendcommand("privmsg " & DL_Array(i_download).Channel & " :@" & DL_Array(i_download).Username)
+                                                                    DL_Array(i_download).Requested = True
+                                                                    DL_Array(i_download).Status = CurrentLanguage.Download_requested
+                                                                    ListView_download.Items(i_download).SubItems(4).Text = DL_Array(i_download).Status
                                                                     Timer_LastRequest.Start()
                                                                     Exit For
-                                                                ElseIf AllowedRequest(DL_Array(ixviii).Username) = True Then
-                                                                    irc_sendcommand("privmsg " & DL_Array(ixviii).Channel & " :!" & DL_Array(ixviii).Username & " " & DL_Array(ixviii).Filename)
-                                                                    DL_Array(ixviii).Requested = True
-                                                                    DL_Array(ixviii).Status = CurrentLanguage.Download_requested
-                                                                    ListView_download.Items(ixviii).SubItems(4).Text = DL_Array(ixviii).Status
+                                                                ElseIf AllowedRequest(DL_Array(i_download).Username) = True Then
+                                                                    irc_sendcommand("privmsg " & DL_Array(i_download).Channel & " :!" & DL_Array(i_download).Username & " " & DL_Array(i_download).Filename)
+                                                                    DL_Array(i_download).Requested = True
+                                                                    DL_Array(i_download).Status = CurrentLanguage.Download_requested
+                                                                    ListView_download.Items(i_download).SubItems(4).Text = DL_Array(i_download).Status
                                                                     Timer_LastRequest.Start()
                                                                     Exit For
                                                                 End If
@@ -573,19 +568,19 @@ Partial Public Class Panel
 
 
                                         If ListView_songlists.Items.Count > 0 Then
-                                            Dim ii_songlist As ListViewItem
-                                            ii_songlist = ListView_songlists.FindItemWithText(LCase(user), False, 0, False)
-                                            If Not ii_songlist Is Nothing Then
-                                                ii_songlist.SubItems(1).Text = CurrentLanguage.SongList_Offline
-                                                ii_songlist.SubItems(5).Text = ""
+                                            Dim songlist_item As ListViewItem
+                                            songlist_item = ListView_songlists.FindItemWithText(LCase(user), False, 0, False)
+                                            If Not songlist_item Is Nothing Then
+                                                songlist_item.SubItems(1).Text = CurrentLanguage.SongList_Offline
+                                                songlist_item.SubItems(5).Text = ""
                                             End If
                                         End If
 
                                         If Not DL_Array Is Nothing Then
-                                            For ixvii = 0 To DL_Array.Length - 1
-                                                If LCase(DL_Array(ixvii).Username) = LCase(user) Then
-                                                    DL_Array(ixvii).Status = CurrentLanguage.Download_user_offline
-                                                    ListView_download.Items(ixvii).SubItems(4).Text = DL_Array(ixvii).Status
+                                            For i_download = 0 To DL_Array.Length - 1
+                                                If LCase(DL_Array(i_download).Username) = LCase(user) Then
+                                                    DL_Array(i_download).Status = CurrentLanguage.Download_user_offline
+                                                    ListView_download.Items(i_download).SubItems(4).Text = DL_Array(i_download).Status
                                                 End If
                                             Next
                                         End If
@@ -605,23 +600,23 @@ Partial Public Class Panel
                                     If RadioButton_SearchCSE.Checked = False Then
                                         ToolStripDropDownButton_Channel.DropDownItems(CurrentChannelIndex).Text &= " (" & CurrentLanguage.Channel_Unavailable & ")"
 
-                                        For iii_chan = 0 To Microsoft.VisualBasic.UBound(Channel_Array) - 1
-                                            If Channel_Array(iii_chan).IsUnavailable = False Then
+                                        For i_channel = 0 To Microsoft.VisualBasic.UBound(Channel_Array) - 1
+                                            If Channel_Array(i_channel).IsUnavailable = False Then
                                                 Dim search_in_channel As Boolean
                                                 Dim oldname As String
                                                 search_in_channel = True
-                                                For ixix = 0 To Search_Array.Count - 1
-                                                    If Search_Array(ixix).Channel = Channel_Array(iii_chan).Name Then
+                                                For i_search = 0 To Search_Array.Count - 1
+                                                    If Search_Array(i_search).Channel = Channel_Array(i_channel).Name Then
                                                         search_in_channel = False
                                                         Exit For
                                                     End If
                                                 Next
 
-                                                CurrentChannelIndex = iii_chan
+                                                CurrentChannelIndex = i_channel
                                                 oldname = Channel_Array(CurrentChannelIndex).Name
 
-                                                For xx = 0 To CurrentChannelIndex - 1
-                                                    Channel_Array(CurrentChannelIndex - xx) = Channel_Array(CurrentChannelIndex - xx - 1)
+                                                For i_shift = 0 To CurrentChannelIndex - 1
+                                                    Channel_Array(CurrentChannelIndex - i_shift) = Channel_Array(CurrentChannelIndex - i_shift - 1)
                                                 Next
 
                                                 CurrentChannelIndex = 0
@@ -634,8 +629,8 @@ Partial Public Class Panel
 
 
                                                 Timer_LastSearch.Stop()
-                                                For xxvii = 0 To Search_Array.Count - 1
-                                                    If Search_Array(xxvii).Timer_SendSearch.Enabled = True Then Search_Array(xxvii).Timer_SendSearch.Stop()
+                                                For i_search = 0 To Search_Array.Count - 1
+                                                    If Search_Array(i_search).Timer_SendSearch.Enabled = True Then Search_Array(i_search).Timer_SendSearch.Stop()
                                                 Next
 
                                                 If search_in_channel = True Then
@@ -657,7 +652,7 @@ Partial Public Class Panel
                                 End If
                             End If
                         Next
-                        words = Nothing
+                        lines = Nothing
                     End While
                     Timer_idle.Start()
                 End If

@@ -146,8 +146,8 @@ Partial Public Class Panel
 
     Private Sub Init_ConfigFile()
 
-        Dim str As String
-        Dim str2 As String
+        Dim ConfigString As String
+        Dim ConfigValue As String
 
         ' The default config is copied only when the user's copy is missing, so an existing file
         ' is never overwritten.
@@ -165,8 +165,8 @@ Partial Public Class Panel
         ComboBox_language.Items.Clear()
         My.Forms.Form_Startup.ComboBox_language_startup.Items.Clear()
 
-        Dim dirInfo2 As New IO.DirectoryInfo(Dir_Languages)
-        For Each item As System.IO.FileInfo In dirInfo2.GetFiles("*.txt")
+        Dim dirInfo As New IO.DirectoryInfo(Dir_Languages)
+        For Each item As System.IO.FileInfo In dirInfo.GetFiles("*.txt")
 
             ' Drops the text after the last dot, so "English.txt" is listed as "English".
             ComboBox_language.Items.Add(Strings.Left(item.Name, InStrRev(item.Name, ".") - 1))
@@ -175,36 +175,36 @@ Partial Public Class Panel
         TreeView_options.SelectedNode = TreeView_options.Nodes.Item(0)
 
 
-        Dim reader As New System.IO.StreamReader(Dir_Roaming + "\Evvibex\Config.txt")
+        Dim ConfigReader As New System.IO.StreamReader(Dir_Roaming + "\Evvibex\Config.txt")
         'loop all lines until end of file
-        str = reader.ReadLine
-        While (str IsNot Nothing)
+        ConfigString = ConfigReader.ReadLine
+        While (ConfigString IsNot Nothing)
 
             ' The whole line is lowercased, so values such as the nickname and search history come
             ' back in lowercase; the two paths are read from the line as saved.
-            Dim Line As String = str.Trim()
-            str = LCase(Line)
-            If str.Length > 0 And InStr(str, "=") <> 0 Then
+            Dim Line As String = ConfigString.Trim()
+            ConfigString = LCase(Line)
+            If ConfigString.Length > 0 And InStr(ConfigString, "=") <> 0 Then
 
                 ' The value is everything after the first "=", so it may itself contain "=":
                 ' "a=b=c" gives key "a" and value "b=c".
-                str2 = Strings.Right(str, Len(str) - InStr(str, "="))
+                ConfigValue = Strings.Right(ConfigString, Len(ConfigString) - InStr(ConfigString, "="))
 
                 ' Unknown keys are skipped. A repeated key overrides the earlier value, except
                 ' searchhistory, which adds its entries again. A malformed value for a CBool, CInt
                 ' or CDate key throws and stops the rest of the load.
-                Select Case Strings.Left(str, InStr(str, "=") - 1)
+                Select Case Strings.Left(ConfigString, InStr(ConfigString, "=") - 1)
 
                     Case "version"
-                        ConfigFileVersion = str2
+                        ConfigFileVersion = ConfigValue
 
                     Case "autosortservers"
-                        CheckBox_sortservers.Checked = CBool(str2)
+                        CheckBox_sortservers.Checked = CBool(ConfigValue)
                     Case "searchhistorynumber"
-                        ComboBox_searchhistorynumber.Text = str2
+                        ComboBox_searchhistorynumber.Text = ConfigValue
 
                     Case "searchhistory"
-                        Dim parts() As String = Split(str2, ",")
+                        Dim parts() As String = Split(ConfigValue, ",")
                         For x As Integer = 0 To UBound(parts)
 
                             ' An empty string equals Nothing here, so blank and whitespace-only
@@ -218,75 +218,75 @@ Partial Public Class Panel
                         Next
 
                     Case "language"
-                        Load_Language(str2)
+                        Load_Language(ConfigValue)
 
                     Case "downloaddir"
                         TextBox_downloaddir.Text = Mid(Line, InStr(Line, "=") + 1)
 
                     Case "autoclearsong"
-                        CheckBox_clearsong.Checked = CBool(str2)
+                        CheckBox_clearsong.Checked = CBool(ConfigValue)
                     Case "useexternalplayer"
-                        CheckBox_externalplayer.Checked = CBool(str2)
+                        CheckBox_externalplayer.Checked = CBool(ConfigValue)
 
                     Case "externalplayerpath"
                         TextBox_externalplayer.Text = Mid(Line, InStr(Line, "=") + 1)
 
                     Case "playsounds"
-                        CheckBox_playsounds.Checked = CBool(str2)
+                        CheckBox_playsounds.Checked = CBool(ConfigValue)
 
                     Case "resume"
-                        CheckBox_Resume.Checked = CBool(str2)
+                        CheckBox_Resume.Checked = CBool(ConfigValue)
 
                     Case "convertunderscore"
-                        CheckBox_convertunderscore.Checked = CBool(str2)
+                        CheckBox_convertunderscore.Checked = CBool(ConfigValue)
 
                     Case "quitconfirmation"
-                        CheckBox_quitconfirmation.Checked = CBool(str2)
+                        CheckBox_quitconfirmation.Checked = CBool(ConfigValue)
 
                     Case "logging"
-                        CheckBox_Log.Checked = CBool(str2)
+                        CheckBox_Log.Checked = CBool(ConfigValue)
 
                     Case "autoupdate"
-                        CheckBox_AutoUpdate.Checked = CBool(str2)
+                        CheckBox_AutoUpdate.Checked = CBool(ConfigValue)
                     Case "lastupdatecheck"
-                        LastUpdateCheck = CDate(str2)
+                        LastUpdateCheck = CDate(ConfigValue)
 
                     Case "panel_width"
-                        Me.Width = CInt(str2)
+                        Me.Width = CInt(ConfigValue)
 
                     Case "panel_height"
-                        Me.Height = CInt(str2)
+                        Me.Height = CInt(ConfigValue)
 
                     Case "panel_windowstate"
                         ' The number is cast to FormWindowState: 0 Normal, 1 Minimized, 2
                         ' Maximized.
-                        WindowState = CInt(str2)
+                        WindowState = CInt(ConfigValue)
 
                     Case "panel_left"
                         ' An empty value leaves the window where it is.
-                        If Not str2 = Nothing Then
-                            Me.Left = str2
+                        If Not ConfigValue = Nothing Then
+                            Me.Left = ConfigValue
                         End If
                     Case "panel_top"
-                        If Not str2 = Nothing Then
-                            Me.Top = str2
+                        If Not ConfigValue = Nothing Then
+                            Me.Top = ConfigValue
                         End If
 
                     Case "download_column0_width"
-                        ListView_download.Columns(0).Width = CInt(str2)
+                        ListView_download.Columns(0).Width = CInt(ConfigValue)
                     Case "download_column1_width"
-                        ListView_download.Columns(1).Width = CInt(str2)
+                        ListView_download.Columns(1).Width = CInt(ConfigValue)
                     Case "download_column2_width"
-                        ListView_download.Columns(2).Width = CInt(str2)
+                        ListView_download.Columns(2).Width = CInt(ConfigValue)
                     Case "download_column3_width"
-                        ListView_download.Columns(3).Width = CInt(str2)
+                        ListView_download.Columns(3).Width = CInt(ConfigValue)
                     Case "download_column4_width"
-                        ListView_download.Columns(4).Width = CInt(str2)
+                        ListView_download.Columns(4).Width = CInt(ConfigValue)
 
                     Case "search_method"
 
                         ' Any value other than CSE_User_Alternate selects the normal search.
-                        If Not LCase(str2) = CSE_User_Alternate Then
+                        If Not LCase(ConfigValue) = CSE_User_Alternate Then
                             RadioButton_SearchNormal.Checked = True
                         Else
                             RadioButton_SearchCSE.Checked = True
@@ -294,7 +294,7 @@ Partial Public Class Panel
 
                     Case "show_dl_search_tab"
 
-                        CheckBox_DownloadTab.Checked = CBool(str2)
+                        CheckBox_DownloadTab.Checked = CBool(ConfigValue)
                         ' Album art depends on the download tab, so it is disabled when the tab is
                         ' off.
                         If CheckBox_DownloadTab.Checked = False Then
@@ -305,40 +305,40 @@ Partial Public Class Panel
 
                         ' Colours are stored as signed 32-bit ARGB integers. For example,
                         ' -16777216 is opaque black.
-                        Label_InterfaceColor.BackColor = Color.FromArgb(CInt(str2))
+                        Label_InterfaceColor.BackColor = Color.FromArgb(CInt(ConfigValue))
 
                     Case "font_color"
 
-                        Label_FontSample.ForeColor = Color.FromArgb(CInt(str2))
+                        Label_FontSample.ForeColor = Color.FromArgb(CInt(ConfigValue))
 
                     Case "requested_color"
 
-                        Label_RequestedSample.ForeColor = Color.FromArgb(CInt(str2))
+                        Label_RequestedSample.ForeColor = Color.FromArgb(CInt(ConfigValue))
 
                     Case "display_albumart"
 
-                        CheckBox_AlbumArt.Checked = CBool(str2)
+                        CheckBox_AlbumArt.Checked = CBool(ConfigValue)
 
                     Case "albumart_height"
 
-                        DL_height = CInt(str2)
+                        DL_height = CInt(ConfigValue)
 
                     Case "filetype"
 
-                        Current_FileType = CInt(str2)
+                        Current_FileType = CInt(ConfigValue)
 
                     Case "nickname"
-                        Nickname = str2
+                        Nickname = ConfigValue
 
                 End Select
 
             End If
 
-            str = reader.ReadLine
+            ConfigString = ConfigReader.ReadLine
         End While
 
-        reader.Close()
-        reader.Dispose()
+        ConfigReader.Close()
+        ConfigReader.Dispose()
 
         ' Draws the outline around the magnifier and the search box. It starts 2 px left of the
         ' icon and ends at the box's right edge. With the icon at left 10, width 20 and the box at
