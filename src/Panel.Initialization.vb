@@ -651,8 +651,8 @@ Partial Public Class Panel
 
             'controleert hoe groot het Log.txt bestand is
             Dim LogFile As New IO.FileInfo(Dir_Roaming & "\Evvibex\Log.txt")
-            ' Once the log exceeds 512000 bytes, roughly the oldest quarter is dropped.
-            If LogFile.Length > 512000 Then
+            ' Once the log exceeds Log_MaxSize bytes, roughly the oldest quarter is dropped.
+            If LogFile.Length > Log_MaxSize Then
                 'bewaar alleen het deel vanaf de eerste regel na het eerste kwart van het bestand
                 Dim LOG_r As New StreamReader(Dir_Roaming & "\Evvibex\Log.txt")
                 Dim fileContent As String = LOG_r.ReadToEnd()

@@ -1088,7 +1088,7 @@ Partial Class Panel
         Button_ClearLog.Text = CurrentLanguage.Button_ClearLog
 
         Label_about.Text = CurrentLanguage.Label_about
-        Label_version.Text = CurrentLanguage.Label_version & " 8.2.9a (2013/02/10)"
+        Label_version.Text = CurrentLanguage.Label_version & " " & EvvibexVersion & EvvibexRevision & " " & EvvibexDate
         Label_news.Text = CurrentLanguage.Label_news
 
         ' RichTextBox_news is a file name inside Dir_News, not display text. If the file is

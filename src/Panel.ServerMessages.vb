@@ -88,7 +88,7 @@ Partial Public Class Panel
                                             ListView_download.Items(i).SubItems(4).Text = DL_Array(i).Status
                                             Leave_Channel(i)
 
-                                            If CheckBox_playsounds.Checked = True Then PlaySound(Dir_Sounds & "\unable to connect.wav", 0, 1)
+                                            If CheckBox_playsounds.Checked = True Then PlaySound(Dir_Sounds & "\" & Sound_Unable_to_Connect, 0, 1)
                                         Else
                                             Continue For
                                         End If
@@ -134,7 +134,7 @@ Partial Public Class Panel
                                     Dim User As String
 
                                     User = Mid(line, InStr(line, ":") + 1, InStr(line, "!") - InStr(line, ":") - 1)
-                                    irc_sendcommand("notice " & User & " :" & Chr(1) & "VERSION Evvibex 8.2.9a Windows" & Chr(1))
+                                    irc_sendcommand("notice " & User & " :" & Chr(1) & "VERSION Evvibex " & EvvibexVersion & EvvibexRevision & " Windows" & Chr(1))
                                 ElseIf InStr(LCase(line), "queue status") <> 0 Then
                                     Dim User As String
                                     Dim Song As String
@@ -237,7 +237,7 @@ Partial Public Class Panel
                                                 End If
                                             Next
 
-                                            If CheckBox_playsounds.Checked = True And unable_to_connect = True Then PlaySound(Dir_Sounds & "\unable to connect.wav", 0, 1)
+                                            If CheckBox_playsounds.Checked = True And unable_to_connect = True Then PlaySound(Dir_Sounds & "\" & Sound_Unable_to_Connect, 0, 1)
                                         End If
 
                                     End If
@@ -328,7 +328,7 @@ Partial Public Class Panel
 
                                     If RadioButton_SearchCSE.Checked = True Then
                                         ToolStripDropDownButton_Channel.Enabled = False
-                                        irc_sendcommand("whois csev2")
+                                        irc_sendcommand("whois " & CSE_User)
                                         Dim random_number As New Random
                                         Dim chosen_channel As String
 
@@ -428,7 +428,7 @@ Partial Public Class Panel
                                             Timer_serverconnect.Stop()
                                             Timer_serverconnect.Start()
                                         Else
-                                            irc_sendcommand("whois cse")
+                                            irc_sendcommand("whois " & CSE_User_Alternate)
                                         End If
                                     ElseIf LCase(user) = CSE_User_Alternate Then
                                         If CSE_WhoisWithChannel = True Then

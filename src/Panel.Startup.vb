@@ -53,7 +53,7 @@ Partial Public Class Panel
         ' The form stays hidden while settings load, so window size, position and colours from the
         ' config file are applied before it is first drawn.
         Me.Hide()
-        Me.Text = "Evvibex 8.2.9a"
+        Me.Text = "Evvibex " & EvvibexVersion & EvvibexRevision
         ' Both lists must exist before Init_ConfigFile, which writes saved widths into the
         ' download list's columns.
         Init_Create_ListView_Download()

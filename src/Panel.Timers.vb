@@ -135,7 +135,7 @@ Partial Public Class Panel
                                     If CheckBox_playsounds.Checked = True Then
                                         ' Flag 1 plays the sound asynchronously, so the tick does
                                         ' not wait for it.
-                                        PlaySound(Dir_Sounds & "\completed.wav", 0, 1)
+                                        PlaySound(Dir_Sounds & "\" & Sound_Completed, 0, 1)
                                     End If
 
                                     If CheckBox_clearsong.Checked = True Then
@@ -168,7 +168,7 @@ Partial Public Class Panel
                             Leave_Channel(i)
 
                             If CheckBox_playsounds.Checked = True Then
-                                PlaySound(Dir_Sounds & "\unable to connect.wav", 0, 1)
+                                PlaySound(Dir_Sounds & "\" & Sound_Unable_to_Connect, 0, 1)
                             End If
                         End If
                     End If

@@ -53,7 +53,7 @@ Partial Public Class Panel
             End If
         Else
             If InStr(WebsiteVersion, "<") = 0 Then
-                If InStr(LCase(WebsiteVersion), "8.2.9a setup") = 0 Then
+                If InStr(LCase(WebsiteVersion), EvvibexVersion & EvvibexRevision & " setup") = 0 Then
                     Form_Update.Label_Update.Text = CurrentLanguage.TextBox_Update_NewVersion
                     Form_Update.Button_Update.Text = CurrentLanguage.Button_Update_Download
                     If ForceUpdate = False Then
@@ -105,7 +105,7 @@ Partial Public Class Panel
         Dim History_Complete As String = ""
         Dim SW As New StreamWriter(Dir_Roaming & "\Evvibex\Config.txt")
         SW.Flush()
-        SW.WriteLine("version=8.2.9")
+        SW.WriteLine("version=" & EvvibexVersion)
         SW.WriteLine("autosortservers=" & CheckBox_sortservers.Checked)
         SW.WriteLine("searchhistorynumber=" & ComboBox_searchhistorynumber.Text)
         For i As Integer = 0 To ComboBox_search.Items.Count - 1
@@ -318,7 +318,7 @@ Partial Public Class Panel
 
     Private Sub Button_search_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_Search.Click
         If ComboBox_search.Text.Length <> 0 And ComboBox_search.Text <> CurrentLanguage.SearchString Then
-            If CheckBox_playsounds.Checked Then PlaySound(Dir_Sounds + "\search.wav", 0, 1)
+            If CheckBox_playsounds.Checked Then PlaySound(Dir_Sounds & "\" & Sound_Search, 0, 1)
             Button_Search.FlatStyle = FlatStyle.Standard
             Dim SearchText As String = RemoveExtraChars(ComboBox_search.Text, False)
             ComboBox_search.Text = SearchText
@@ -338,7 +338,7 @@ Partial Public Class Panel
                         DCCchat_sendcommand(".search " & Search_Filter() + SearchText)
                     Else
                         CSESearchPending = Search_Filter() + SearchText
-                        irc_sendcommand("whois csev2")
+                        irc_sendcommand("whois " & CSE_User)
                     End If
                 End If
             Else
