@@ -1,4 +1,4 @@
-Imports GoogleSearch
+Imports Google.API.Search
 Imports System.IO
 Imports System.Math
 Imports Microsoft.VisualBasic.PowerPacks
