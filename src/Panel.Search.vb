@@ -2,11 +2,11 @@ Partial Public Class Panel
 
 #Region "Search"
 
-    Private Function RemoveExtraChars(ByVal text As String, ByVal b As Boolean) As String
-        'Signs the bots' wildcard search can't take become spaces (b True keeps them, for the filter)
+    Private Function RemoveExtraChars(ByVal text As String, ByVal KeepSigns As Boolean) As String
+        'Signs the bots' wildcard search can't take become spaces (KeepSigns keeps them, for the filter)
         Dim CleanText As String = ""
         For Each c As Char In text
-            If Char.IsLetterOrDigit(c) Or (b And Not Char.IsControl(c)) Then
+            If Char.IsLetterOrDigit(c) Or (KeepSigns And Not Char.IsControl(c)) Then
                 CleanText &= c
             Else
                 CleanText &= " "
